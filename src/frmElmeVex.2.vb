@@ -104,6 +104,26 @@ Partial Public Class frmElmeVex
         Message("Welcome to BULK SMS")
         ClearForm()
     End Sub
+    Public Sub SetEventHandler(ByVal obj As Control)
+        For Each ctl As Control In obj.Controls
+            If TypeOf ctl Is TextBox Then
+                AddHandler ctl.GotFocus, AddressOf EventHand.TextBox_GotFocus
+                AddHandler ctl.LostFocus, AddressOf EventHand.TextBox_LostFocus
+                AddHandler ctl.KeyPress, AddressOf EventHand.Textbox_keypress
+            ElseIf TypeOf ctl Is Button Then
+                AddHandler ctl.GotFocus, AddressOf EventHand.Button_GotFocus
+                AddHandler ctl.LostFocus, AddressOf EventHand.Button_LostFocus
+            ElseIf TypeOf ctl Is ComboBox Then
+                AddHandler ctl.GotFocus, AddressOf EventHand.ComboBox_GotFocus
+                AddHandler ctl.LostFocus, AddressOf EventHand.ComboBox_LostFocus
+                AddHandler ctl.KeyDown, AddressOf EventHand.ComboBox_KeyDown
+            ElseIf TypeOf ctl Is RadioButton Or TypeOf ctl Is CheckBox Then
+                AddHandler ctl.GotFocus, AddressOf EventHand.RadioButton_GotFocus
+                AddHandler ctl.LostFocus, AddressOf EventHand.RadioButton_LostFocus
+            End If
+            SetEventHandler(ctl)
+        Next
+    End Sub
     Public Sub ClearForm()
         TextClear(Me)
         txtGroupID.Text = RtnMaxID("GroupDetail", "Groupid")

@@ -27,13 +27,13 @@ Module ModSMS
         dbLoginType = Mid(objsr.ReadLine, 19)
         objsr.Close()
         A_MasterName = strCompid & "SMS"
-        strcn = String.Format("Persist Security Info = False;Data Source =sqlserver.example;Initial Catalog =SmsDb;user id =DB_USER;password=DB_PASSWORD; Connection Timeout=10000")
+        strcn = String.Format("Persist Security Info = False;Data Source ={0};Initial Catalog =SmsDb;user id =DB_USER;password=DB_PASSWORD; Connection Timeout=10000", dbServer)
         conmaster = New SqlConnection(strcn)
         Dim strmast As String
-        strmast = String.Format("Persist Security Info = False;Data Source =sqlserver.example;Initial Catalog =SmsDb;user id =DB_USER;password=DB_PASSWORD; Connection Timeout=10000")
+        strmast = String.Format("Persist Security Info = False;Data Source ={0};Initial Catalog =SmsDb;user id =DB_USER;password=DB_PASSWORD; Connection Timeout=10000", dbServer)
         dbmast = New SqlConnection(strmast)
         Dim strwabcon As String
-        strwabcon = String.Format("Persist Security Info = False;Data Source =sqlserver.example;Initial Catalog =SmsDb;user id =DB_USER;password=DB_PASSWORD; Connection Timeout=10000")
+        strwabcon = String.Format("Persist Security Info = False;Data Source ={0};Initial Catalog =SmsDb;user id =DB_USER;password=DB_PASSWORD; Connection Timeout=10000", dbServer)
         Wabcon = New SqlConnection(strwabcon)
     End Sub
     Public Sub TextClear(ByVal obj As Object)

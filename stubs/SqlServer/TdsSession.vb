@@ -1,6 +1,7 @@
 ' One client connection of the SQL Server stand-in: the TDS messages that Mono's SqlClient sends
 ' (prelogin, login, SQL batch, sp_executesql, begin/commit/rollback) answered from SQLite.
 Imports System.Net.Sockets
+Imports System.Text.RegularExpressions
 
 Public Class TdsSession
 
@@ -267,7 +268,7 @@ Public Class TdsSession
                     Next
                     Using reader As SqliteDataReader = cmd.ExecuteReader()
                         If reader.FieldCount > 0 Then
-                            WriteDone(reply, doneToken, more Or DoneCount, &HC1, WriteResult(reply, reader))
+                            WriteDone(reply, doneToken, more Or DoneCount, &HC1, WriteResult(reply, reader, statements(i)))
                         Else
                             WriteDone(reply, doneToken, more Or DoneCount, &HC3, Math.Max(0, reader.RecordsAffected))
                         End If
@@ -293,8 +294,9 @@ Public Class TdsSession
         Return value
     End Function
 
-    ' COLMETADATA and the rows; returns the row count.
-    Private Function WriteResult(ByVal reply As MemoryStream, ByVal reader As SqliteDataReader) As Integer
+    ' COLMETADATA and the rows; returns the row count. A column is named as the statement spells
+    ' it, as SQL Server does (SQLite gives a plain column the table's spelling).
+    Private Function WriteResult(ByVal reply As MemoryStream, ByVal reader As SqliteDataReader, ByVal statement As String) As Integer
         Dim count As Integer = reader.FieldCount
         Dim rows As New List(Of Object())
         While reader.Read()
@@ -313,7 +315,8 @@ Public Class TdsSession
                 If Not TypeOf row(i) Is DBNull Then first = row(i) : Exit For
             Next
             kinds(i) = If(String.Equals(reader.GetDataTypeName(i), TSql.DateTimeType, StringComparison.OrdinalIgnoreCase), Kind.DateTime, KindOf(first))
-            plp(i) = rows.Exists(Function(row) TypeOf row(i) Is String AndAlso CStr(row(i)).Length > 4000)
+            Dim column As Integer = i
+            plp(i) = rows.Exists(Function(row) TypeOf row(column) Is String AndAlso CStr(row(column)).Length > 4000)
             reply.Write(BitConverter.GetBytes(0), 0, 4) : WriteUShort(reply, 1)
             Select Case kinds(i)
                 Case Kind.Int32 : reply.WriteByte(&H26) : reply.WriteByte(4)
@@ -323,6 +326,8 @@ Public Class TdsSession
                 Case Else : reply.WriteByte(&HE7) : WriteUShort(reply, If(plp(i), &HFFFF, 8000)) : reply.Write(Collation, 0, 5)
             End Select
             Dim name As String = reader.GetName(i)
+            Dim spelled As Match = Regex.Match(statement, "\b" & Regex.Escape(name) & "\b", RegexOptions.IgnoreCase)
+            If spelled.Success Then name = spelled.Value
             WriteBVarchar(reply, If(name.Length > 128, name.Substring(0, 128), name))
         Next
         For Each row In rows

@@ -93,7 +93,7 @@ Partial Public Class frmElmeVex
         DGView.DataSource = dt
 
         If OptPendingView.Checked = True And OptMobile.Checked = True Then
-            Message("Pending View - Pending SMS - " & dt.Rows.Count - 1)
+            Message("Pending View - Pending SMS - " & dt.Rows.Count)
         End If
 
         Dim style As DataGridViewCellStyle

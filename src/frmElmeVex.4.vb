@@ -269,7 +269,7 @@ Partial Public Class frmElmeVex
 
         If comDT.Rows.Count > 0 Then
             For SmsCount = 0 To comDT.Rows.Count - 1
-                Dim SendSMS As Boolean
+                Dim SendSMS As Boolean = False
 
                 msgSend = ""
                 Cursor.Current = Cursors.WaitCursor
@@ -332,6 +332,7 @@ Partial Public Class frmElmeVex
         If e.KeyCode = Keys.Delete And OptPendingView.Checked = True Then
             Dim sqlcom As New SqlClient.SqlCommand
             sql = "delete from SendDetail where SendDetid = @SendDetid"
+            If conmaster.State <> ConnectionState.Open Then conmaster.Open()
             sqlcom = New SqlClient.SqlCommand(sql, conmaster)
             sqlcom.Parameters.AddWithValue("@SendDetid", DGView.CurrentRow.Cells("SendDetid").Value.ToString)
             sqlcom.ExecuteNonQuery()

@@ -6,6 +6,9 @@ Imports System.Net.Sockets
 
 Public Module Gateway
 
+    ' One request a connection. The reply's end is the connection's close, with no
+    ' Content-Length: Mono then frees the connection once the body is read, although the program
+    ' never closes its responses.
     Public Sub Answer(ByVal client As TcpClient)
         Try
             Dim stream As NetworkStream = client.GetStream()
@@ -21,11 +24,9 @@ Public Module Gateway
                     query(parts(0)) = Uri.UnescapeDataString(If(parts.Length > 1, parts(1), ""))
                 Next
             End If
-            Dim body() As Byte = Encoding.UTF8.GetBytes(Record(query))
-            Dim head() As Byte = Encoding.ASCII.GetBytes("HTTP/1.1 200 OK" & vbCrLf & "Content-Type: text/plain; charset=utf-8" & vbCrLf &
-                                                          "Content-Length: " & body.Length & vbCrLf & "Connection: close" & vbCrLf & vbCrLf)
-            stream.Write(head, 0, head.Length)
-            stream.Write(body, 0, body.Length)
+            Dim reply() As Byte = Encoding.UTF8.GetBytes("HTTP/1.1 200 OK" & vbCrLf & "Content-Type: text/plain; charset=utf-8" & vbCrLf &
+                                                         "Connection: close" & vbCrLf & vbCrLf & Record(query))
+            stream.Write(reply, 0, reply.Length)
         Catch ex As Exception
             Console.WriteLine("Gateway: " & ex.Message)
         Finally

@@ -380,7 +380,7 @@ Partial Public Class frmElmeVex
     Private Sub BtnSheetNameLoad_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BtnSheetNameLoad.Click
         Dim sheetName As String = ""
         For Each sheetName In chkLstExcelSheet.CheckedItems
-            ExcelDT = New DataTable
+            ExcelDT = ImportAttendence(txtExcelFile.Text, sheetName)
             Dim excelApp As New Microsoft.Office.Interop.Excel.ApplicationClass
             Dim workbook As Microsoft.Office.Interop.Excel.Workbook = excelApp.Workbooks.Open(txtExcelFile.Text)
             Dim sheet As Microsoft.Office.Interop.Excel.Worksheet = workbook.Worksheets(sheetName)

@@ -20,7 +20,7 @@ Partial Public Class frmElmeVex
         Dim xlWorkSheet As excel.Worksheet
 
         For Each sheet In chkLstExcelSheet.CheckedItems
-            ExcelDT = New DataTable
+            ExcelDT = ImportAttendence(txtExcelFile.Text, sheet)
             xlApp = New excel.Application
             xlWorkBook = xlApp.Workbooks.Open(txtExcelFile.Text)
             xlWorkSheet = xlWorkBook.Worksheets(sheet)
@@ -123,7 +123,7 @@ Partial Public Class frmElmeVex
                     If MobileNo <> "" Then
 
                         msgSend = Wap_SendSMS(txtExcelMsg.Text, MobileNo)
-                        Message("SMS Sending To - " & Mid(MobileNo, 2))
+                        Message("SMS Sending To - " & MobileNo)
                         ' A successful send clears MobileNo. After the loop it is non-empty only
                         ' if the last checked number threw during sending.
                         MobileNo = ""
@@ -143,16 +143,15 @@ Partial Public Class frmElmeVex
             End If
         Next
 
-        ' This is reached only when the last checked number failed. Mid(MobileNo, 2) drops its
-        ' first character, so for "9876543210" it sends to "876543210".
+        ' This is reached only when the last checked number failed.
         If MobileNo <> "" Then
 
 
-            msgSend = Wap_SendSMS(txtExcelMsg.Text, Mid(MobileNo, 2))
+            msgSend = Wap_SendSMS(txtExcelMsg.Text, MobileNo)
 
 
             Message(msgSend)
-            Message("SMS Sending To - " & Mid(MobileNo, 2))
+            Message("SMS Sending To - " & MobileNo)
 
         End If
 

@@ -50,8 +50,8 @@ Namespace Global.System.Data.OleDb
 
         Friend Sub ReadSheet(ByVal commandText As String, ByVal table As DataTable)
             Dim name As Match = Regex.Match(commandText, "\[(.+)\$\]")
-            Dim sheet As Microsoft.Office.Interop.Excel.Worksheet = Workbook.Worksheets(name.Groups(1).Value)
-            If Not name.Success OrElse sheet Is Nothing Then Throw New InvalidOperationException("No sheet is named in '" & commandText & "'.")
+            Dim sheet As Microsoft.Office.Interop.Excel.Worksheet = If(name.Success, Workbook.Worksheets(name.Groups(1).Value), Nothing)
+            If sheet Is Nothing Then Throw New InvalidOperationException("No sheet is named in '" & commandText & "'.")
             Dim range As Microsoft.Office.Interop.Excel.Range = sheet.UsedRange
             For column As Integer = 1 To range.Columns.Count
                 Dim header As Object = range.Cells(1, column).Value

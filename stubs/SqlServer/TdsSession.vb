@@ -161,7 +161,8 @@ Public Class TdsSession
     ' sp_executesql: the statement, the declarations, then the named values.
     Private Sub RunRpc()
         SkipAllHeaders()
-        If ReadUShort() = &HFFFF Then ReadUShort() Else Pos -= 2 : ReadBVarchar()
+        Dim nameLength As Integer = ReadUShort()
+        If nameLength = &HFFFF Then ReadUShort() Else Pos += nameLength * 2
         ReadUShort()
         Dim statement As String = Nothing
         Dim values As New Dictionary(Of String, Object)(StringComparer.OrdinalIgnoreCase)

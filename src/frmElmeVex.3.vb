@@ -40,6 +40,7 @@ Partial Public Class frmElmeVex
 
     End Sub
     Private Sub mnuExit_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuExit.Click
+        TrayIcon.Visible = False
         End
     End Sub
 

@@ -296,7 +296,7 @@ Public Class TdsSession
     End Function
 
     ' COLMETADATA and the rows; returns the row count. A column is named as the statement spells
-    ' it, as SQL Server does (SQLite gives a plain column the table's spelling).
+    ' it, its "as" alias first, as SQL Server does (SQLite gives a plain column the table's spelling).
     Private Function WriteResult(ByVal reply As MemoryStream, ByVal reader As SqliteDataReader, ByVal statement As String) As Integer
         Dim count As Integer = reader.FieldCount
         Dim rows As New List(Of Object())
@@ -327,8 +327,9 @@ Public Class TdsSession
                 Case Else : reply.WriteByte(&HE7) : WriteUShort(reply, If(plp(i), &HFFFF, 8000)) : reply.Write(Collation, 0, 5)
             End Select
             Dim name As String = reader.GetName(i)
-            Dim spelled As Match = Regex.Match(statement, "\b" & Regex.Escape(name) & "\b", RegexOptions.IgnoreCase)
-            If spelled.Success Then name = spelled.Value
+            Dim spelled As Match = Regex.Match(statement, "\bas\s+(" & Regex.Escape(name) & ")\b", RegexOptions.IgnoreCase)
+            If Not spelled.Success Then spelled = Regex.Match(statement, "\b(" & Regex.Escape(name) & ")\b", RegexOptions.IgnoreCase)
+            If spelled.Success Then name = spelled.Groups(1).Value
             WriteBVarchar(reply, If(name.Length > 128, name.Substring(0, 128), name))
         Next
         For Each row In rows

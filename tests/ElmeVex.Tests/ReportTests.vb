@@ -19,6 +19,7 @@ Public Class ReportTests
         Assert.Equal("Detail View", form.lblMessage.Text)
         Assert.Equal({"9555555502", "9555555501"}, Column(form.DGView, "MobileNo"))
         Assert.Equal({"11/05/2031", "10/05/2031"}, Column(form.DGView, "SendDate"))
+        Assert.Equal("SendDate", form.DGView.Columns("SendDate").HeaderText)
         Assert.Equal({" 2:20PM", " 9:15AM"}, Column(form.DGView, "SendTime"))
         Assert.Equal({"Sent", "Sent"}, Column(form.DGView, "DelStatus"))
 
@@ -28,6 +29,7 @@ Public Class ReportTests
 
         Click(form.BtnDayWiseDeli)
         Dim days() As String = Column(form.DGView, "SendDAte")
+        Assert.Equal("SendDAte", form.DGView.Columns("SendDAte").HeaderText)
         Assert.Equal({"10/05/2031", "11/05/2031", "01/06/2031"}, days.Skip(days.Length - 3).ToArray())
         Assert.Equal({"1", "1", "1"}, Column(form.DGView, "SendSms").Skip(days.Length - 3).ToArray())
     End Sub

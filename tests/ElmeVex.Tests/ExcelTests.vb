@@ -6,7 +6,7 @@ Public Class ExcelTests
     Private ReadOnly Book As String = Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "Book.xlsx")
 
     Private Shared Function SentTo(ByVal text As String) As String()
-        Return Query("select MobileNo from SendSMS where Msgdet = @p0 order by MobileNo", text).Rows.Cast(Of DataRow)().Select(Function(row) row("MobileNo").ToString()).ToArray()
+        Return Numbers(Query("select MobileNo from SendSMS where Msgdet = @p0 order by MobileNo", text))
     End Function
 
     <Fact>

@@ -3,10 +3,6 @@ Public Class SendTests
 
     Private Const Sent As String = "select MobileNo, Msgdet, senddate, Credit, DelStatus from SendSMS where userid = 'ElmeVex Demo' and Msgdet = @p0 order by MobileNo"
 
-    Private Shared Function Numbers(ByVal rows As DataTable) As String()
-        Return rows.Rows.Cast(Of DataRow)().Select(Function(row) row("MobileNo").ToString()).ToArray()
-    End Function
-
     <Fact>
     Public Sub SendSmsGoesThroughTheGatewayScheduleSendsTheTimeAndLongMsgQueues()
         Dim form As frmElmeVex = Open()

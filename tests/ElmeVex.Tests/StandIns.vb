@@ -108,20 +108,25 @@ Public Module Ui
     ' (Nothing where not marked).
     Public Function NewGroup(ByVal ParamArray contacts()() As Object) As String
         Dim name As String = Unique("Group")
-        Dim groupId As Integer = CInt(Query("select isnull(max(Groupid), 0) + 1 as Id from GroupDetail").Rows(0)("Id"))
+        Dim groupId As Integer = CInt(RtnMaxID("GroupDetail", "Groupid"))
         Execute("insert into GroupDetail(Groupid, GroupName, userid) values (@p0, @p1, 'ElmeVex Demo')", groupId, name)
         For Each contact() As Object In contacts
-            Dim contactId As Integer = CInt(Query("select isnull(max(Contactid), 0) + 1 as Id from ContactDetail").Rows(0)("Id"))
+            Dim birthday As Object = If(contact.Length > 2, contact(2), Nothing)
+            Dim anniversary As Object = If(contact.Length > 3, contact(3), Nothing)
             Execute("insert into ContactDetail(Contactid, Groupid, ContactName, AreaName, ContactNo, userid, chkDob, Dob, chkAnnv, AnniDate) " &
-                    "values (@p0, @p1, @p2, '', @p3, 'ElmeVex Demo', @p4, @p5, @p6, @p7)", contactId, groupId, contact(0), contact(1),
-                    If(contact.Length > 2 AndAlso contact(2) IsNot Nothing, "Y", "N"), If(contact.Length > 2 AndAlso contact(2) IsNot Nothing, contact(2), DBNull.Value),
-                    If(contact.Length > 3 AndAlso contact(3) IsNot Nothing, "Y", "N"), If(contact.Length > 3 AndAlso contact(3) IsNot Nothing, contact(3), DBNull.Value))
+                    "values (@p0, @p1, @p2, '', @p3, 'ElmeVex Demo', @p4, @p5, @p6, @p7)", CInt(RtnMaxID("ContactDetail", "Contactid")), groupId, contact(0), contact(1),
+                    If(birthday Is Nothing, "N", "Y"), If(birthday, DBNull.Value), If(anniversary Is Nothing, "N", "Y"), If(anniversary, DBNull.Value))
         Next
         Return name
     End Function
 
     Public Function Items(ByVal list As ListBox) As String()
         Return list.Items.Cast(Of Object)().Select(Function(item) item.ToString()).ToArray()
+    End Function
+
+    ' The MobileNo of each row.
+    Public Function Numbers(ByVal rows As DataTable) As String()
+        Return rows.Rows.Cast(Of DataRow)().Select(Function(row) row("MobileNo").ToString()).ToArray()
     End Function
 
     Public Function Column(ByVal grid As DataGridView, ByVal name As String) As String()

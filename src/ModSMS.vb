@@ -27,13 +27,13 @@ Module ModSMS
         dbLoginType = Mid(objsr.ReadLine, 19)
         objsr.Close()
         A_MasterName = strCompid & "SMS"
-        strcn = String.Format("Persist Security Info = False;Data Source ={0};Initial Catalog =SmsDb;user id =DB_USER;password=DB_PASSWORD; Connection Timeout=10000", dbServer)
+        strcn = String.Format("Persist Security Info = False;Data Source ={0};Initial Catalog =SmsDb;user id ={1};password={2}; Connection Timeout=10000", dbServer, dbuserid, dbpwd)
         conmaster = New SqlConnection(strcn)
         Dim strmast As String
-        strmast = String.Format("Persist Security Info = False;Data Source ={0};Initial Catalog =SmsDb;user id =DB_USER;password=DB_PASSWORD; Connection Timeout=10000", dbServer)
+        strmast = String.Format("Persist Security Info = False;Data Source ={0};Initial Catalog =SmsDb;user id ={1};password={2}; Connection Timeout=10000", dbServer, dbuserid, dbpwd)
         dbmast = New SqlConnection(strmast)
         Dim strwabcon As String
-        strwabcon = String.Format("Persist Security Info = False;Data Source ={0};Initial Catalog =SmsDb;user id =DB_USER;password=DB_PASSWORD; Connection Timeout=10000", dbServer)
+        strwabcon = String.Format("Persist Security Info = False;Data Source ={0};Initial Catalog =SmsDb;user id ={1};password={2}; Connection Timeout=10000", dbServer, dbuserid, dbpwd)
         Wabcon = New SqlConnection(strwabcon)
     End Sub
     Public Sub TextClear(ByVal obj As Object)
@@ -85,7 +85,7 @@ Module ModSMS
             Return comDT
         Catch ex As Exception
             MsgBox(ex.StackTrace, , )
-            Return Nothing
+            Return New DataTable
         End Try
     End Function
     Public Function ReturnDtVal(ByVal strsql As String, _

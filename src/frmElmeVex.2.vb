@@ -316,11 +316,17 @@ Partial Public Class frmElmeVex
             Catch ex As Exception
                 InsertPendingDetail(Phonenumbers, txtGroupMsg.Text)
                 Message(ex.Message)
+                Phonenumbers = "" : cnt = 0
             End Try
         Next
         If Phonenumbers <> "" Then
-            str = Wap_SendSMS(txtGroupMsg.Text, Mid(Phonenumbers, 2))
-            Message(str)
+            Try
+                str = Wap_SendSMS(txtGroupMsg.Text, Mid(Phonenumbers, 2))
+                Message(str)
+            Catch ex As Exception
+                InsertPendingDetail(Phonenumbers, txtGroupMsg.Text)
+                Message(ex.Message)
+            End Try
         End If
         Phonenumbers = "" : cnt = 0
         For inx As Integer = 0 To lstMobileNo.Items.Count - 1
@@ -338,11 +344,17 @@ Partial Public Class frmElmeVex
             Catch ex As Exception
                 InsertPendingDetail(Phonenumbers, txtGroupMsg.Text)
                 Message(ex.Message)
+                Phonenumbers = "" : cnt = 0
             End Try
         Next
         If Phonenumbers <> "" Then
-            str = Wap_SendSMS(txtGroupMsg.Text, Mid(Phonenumbers, 2))
-            Message(str)
+            Try
+                str = Wap_SendSMS(txtGroupMsg.Text, Mid(Phonenumbers, 2))
+                Message(str)
+            Catch ex As Exception
+                InsertPendingDetail(Phonenumbers, txtGroupMsg.Text)
+                Message(ex.Message)
+            End Try
         End If
     End Sub
 

@@ -12,7 +12,7 @@ Partial Public Class frmElmeVex
             sql = sql & "@MobileNo"
             sql = sql & ",@MsgDet"
             sql = sql & ",'" & Format(Today.Date, "yyyy-MM-dd") & "'"
-            sql = sql & ",'" & Format(Date.Now, "hh:mm:ss tt") & "'"
+            sql = sql & ",'" & Format(Date.Now, "HH:mm:ss") & "'"
             sql = sql & ")"
             cmd = New SqlClient.SqlCommand(sql, conmaster)
             cmd.Parameters.AddWithValue("@MobileNo", If(MobileNo, ""))
@@ -25,7 +25,7 @@ Partial Public Class frmElmeVex
                 sql = sql & "@MobileNo"
                 sql = sql & ",@MsgDet"
                 sql = sql & ",'" & Format(Today.Date, "yyyy-MM-dd") & "'"
-                sql = sql & ",'" & Format(Date.Now, "hh:mm:ss tt") & "'"
+                sql = sql & ",'" & Format(Date.Now, "HH:mm:ss") & "'"
                 sql = sql & ")"
                 cmd = New SqlClient.SqlCommand(sql, conmaster)
                 cmd.Parameters.AddWithValue("@MobileNo", If(MobileNo, ""))
@@ -198,9 +198,9 @@ Partial Public Class frmElmeVex
             End If
 
             Dim StrReq As String
-            StrReq = "http://sms.example/smsautosend.aspx?id=" & WapUserid & "&PWD=" & wapPassword & "&mob=" & mobileno & "&msg=" & msgdet & "&tm=" & cMode
+            StrReq = "http://sms.example/smsautosend.aspx?id=" & Uri.EscapeDataString(WapUserid) & "&PWD=" & Uri.EscapeDataString(wapPassword) & "&mob=" & Uri.EscapeDataString(mobileno) & "&msg=" & Uri.EscapeDataString(msgdet) & "&tm=" & cMode
             If chkSchedule.Checked = True Then
-                StrReq = StrReq & "&stime=" & Format(dtpSchDate.Value, "yyyy-MM-dd hh:mm:ss") & ""
+                StrReq = StrReq & "&stime=" & Format(dtpSchDate.Value, "yyyy-MM-dd HH:mm:ss") & ""
             End If
             Dim req As System.Net.HttpWebRequest
             Dim res As System.Net.HttpWebResponse
@@ -323,6 +323,7 @@ Partial Public Class frmElmeVex
         ImportSheets(txtExcelFile.Text)
     End Sub
     Sub ImportSheets(ByVal pathname As String)
+        If objExcel IsNot Nothing Then objExcel.Quit()
         objExcel = CreateObject("Excel.Application")
         objWorkBook = objExcel.Workbooks.Open(pathname)
         chkLstExcelSheet.Items.Clear()
@@ -340,7 +341,7 @@ Partial Public Class frmElmeVex
             + " 8.0;HDR={1}'"
 
             Dim strFormat12 As String = "Provider=Microsoft.ACE.OLEDB.12.0;Data Source={0};Extended Properties='Excel" _
-            + " 8.0;HDR={1}'"
+            + " 12.0 Xml;HDR={1}'"
             Dim hdr As String = "yes"
             Dim cnStr As String = String.Empty
 
@@ -398,6 +399,7 @@ Partial Public Class frmElmeVex
                 chkLstContentCol.Items.Add(cell.value)
 
             Next
+            excelApp.Quit()
         Next
     End Sub
 

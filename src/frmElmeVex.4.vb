@@ -40,8 +40,8 @@ Partial Public Class frmElmeVex
                         For rowcnt = 2 To objRange.Rows.Count
                             Dim cell As excel.Range
                             cell = objRange.Cells(rowcnt, FileMobileCol)
-                            'Check for duplicate No.
-                            If RemoveDuplicate(cell.value) Then
+                            'Check for duplicate No.; a blank cell holds none
+                            If cell.value IsNot Nothing AndAlso RemoveDuplicate(cell.value) Then
                                 chkLstExcelMobile.Items.Add(cell.value)
                             End If
                         Next
@@ -52,6 +52,7 @@ Partial Public Class frmElmeVex
                     End If
                 Next
             Next
+            xlApp.Quit()
 
         Next
 
@@ -124,8 +125,7 @@ Partial Public Class frmElmeVex
 
                         msgSend = Wap_SendSMS(txtExcelMsg.Text, MobileNo)
                         Message("SMS Sending To - " & MobileNo)
-                        ' A successful send clears MobileNo. After the loop it is non-empty only
-                        ' if the last checked number threw during sending.
+                        ' A send clears MobileNo, and so does a failed one once it is queued.
                         MobileNo = ""
 
                         msgDet = 0
@@ -137,13 +137,14 @@ Partial Public Class frmElmeVex
                     ' A number that fails is queued with its text for the resend button.
                     InsertPendingDetail(MobileNo, msgText)
                     Message(ex.Message)
+                    MobileNo = ""
                 End Try
 
 
             End If
         Next
 
-        ' This is reached only when the last checked number failed.
+        ' Every checked number was sent or queued in the loop, so MobileNo is empty here.
         If MobileNo <> "" Then
 
 
@@ -247,10 +248,10 @@ Partial Public Class frmElmeVex
         sql = "select SendDetid,MobileNo,msgDet from SendDetail "
         sql = sql & "Where SMSDate <= '" & Format(Today.Date, "yyyy-MM-dd") & "'"
 
-        ' Both sides are text, so this is a string comparison and not a time comparison. The date
-        ' filter above compares in the "yyyy-MM-dd" form because in that form text order matches
-        ' date order.
-        sql = sql & " and right(smsTime,7) <= '" & Format(Date.Now, "hh:mm:ss tt") & "' "
+        ' A row of an earlier day is due at any time; one of today is due once its time has come.
+        ' Times are kept in the 24-hour "HH:mm:ss" form, whose text order matches time order, as the
+        ' "yyyy-MM-dd" form of the date filter above does for dates.
+        sql = sql & " and (SMSDate < '" & Format(Today.Date, "yyyy-MM-dd") & "' or smsTime <= '" & Format(Date.Now, "HH:mm:ss") & "') "
         ' Oldest rows are resent first. SendDetid breaks ties between rows with the same date and
         ' time.
         sql = sql & "Order by smsDate,SmsTime,SendDetid"
@@ -396,7 +397,7 @@ Partial Public Class frmElmeVex
                 firstname = objRange.Cells(i, 1)
                 ' Column 1 holds the mobile number. Rows whose value is not exactly 10 characters
                 ' are skipped.
-                If Len(firstname.value.ToString) = 10 Then
+                If Len(CStr(firstname.value)) = 10 Then
                     'Create the Message to Send
                     sendSmsMsg = ""
                     For k = 2 To objRange.Columns.Count
@@ -411,6 +412,7 @@ Partial Public Class frmElmeVex
                     Message("Message Send to :" & firstname.value)
                 End If
             Next
+            xlApp.Quit()
         Next
 
 

@@ -18,10 +18,16 @@ Partial Public Class frmElmeVex
 
         Dim pArray() As String
         Dim index As Integer
-        ' Only the message text is required. Title, option and repeat count go in as they stand.
+        ' The message text is required, and an option that writes rows: one of the list, with a
+        ' repeat count for DAILY, MONTHLY and YEARLY. The title goes in as it stands.
         If txtremmsg.Text = "" Then
             MsgBox("Enter Detail Here")
             txtremmsg.Focus()
+            Exit Sub
+        End If
+        If cboremoption.Items.IndexOf(cboremoption.Text) < 0 Or (Val(cboremrepet.Text) = 0 And (cboremoption.Text = "DAILY" Or cboremoption.Text = "MONTHLY" Or cboremoption.Text = "YEARLY")) Then
+            MsgBox("Select the Option and Repeat")
+            cboremoption.Focus()
             Exit Sub
         End If
 
@@ -43,10 +49,9 @@ Partial Public Class frmElmeVex
         ' Every insert runs as its own command with no surrounding transaction. If one fails, the
         ' rows written before it stay in the table, and the handler below only reports the error.
         Try
-            ' Val returns 0 for empty or non-numeric text. In that case every repeat loop runs
-            ' zero times and repeating options write no rows at all; ONCE, QUARTELY and HALFLY
-            ' still write their single row. The bar's maximum and the loop bounds come from the
-            ' same text, so the values set below never pass the maximum.
+            ' Val returns 0 for empty or non-numeric text. Only ONCE, QUARTELY and HALFLY get here
+            ' with it, and they still write their single row. The bar's maximum and the loop
+            ' bounds come from the same text, so the values set below never pass the maximum.
             progrem.Maximum = Val(cboremrepet.Text)
 
             For Each selgroup In chkremdgroup.CheckedItems
@@ -55,8 +60,7 @@ Partial Public Class frmElmeVex
                 p1 = Split(selgroup, "~")
                 selgroup = p1(0)
 
-                ' The option text is matched against these exact spellings. Text matching none of
-                ' them writes no row for this number, yet the save message below still shows.
+                ' The option text is matched against these exact spellings, the items of the list.
                 If cboremoption.Text = "ONCE" Then
 
                     ' RemTime and BeforeTime take the moment of saving, not a time chosen on the
@@ -67,10 +71,10 @@ Partial Public Class frmElmeVex
                     strsql = strsql & "@Title"
                     strsql = strsql & ",@Detail"
                     strsql = strsql & ",'" & p5 & "'"
-                    strsql = strsql & ",'" & Date.Now & "'"
+                    strsql = strsql & ",'" & Format(Date.Now, "yyyy-MM-dd HH:mm:ss") & "'"
                     strsql = strsql & ",'O'"
                     strsql = strsql & ",'" & p5 & "'"
-                    strsql = strsql & ",'" & Date.Now & "'"
+                    strsql = strsql & ",'" & Format(Date.Now, "yyyy-MM-dd HH:mm:ss") & "'"
                     ' Active and SendSms are stored as Y or N from the two check boxes at the
                     ' moment of saving.
                     strsql = strsql & ",'" & IIf(chkremactive.Checked = True, "Y", "N") & "'"
@@ -101,7 +105,7 @@ Partial Public Class frmElmeVex
                         strsql = strsql & "@Title"
                         strsql = strsql & ",@Detail"
                         strsql = strsql & ",'" & p5 & "'"
-                        strsql = strsql & ",'" & Date.Now & "'"
+                        strsql = strsql & ",'" & Format(Date.Now, "yyyy-MM-dd HH:mm:ss") & "'"
                         strsql = strsql & ",'D'"
 
                         ' Parsing p5 back gives a Date at midnight for the date arithmetic. It is
@@ -112,7 +116,7 @@ Partial Public Class frmElmeVex
                         ' never a BeforeDate here. With 3 repeats that is start+1, start+2 and
                         ' start+3, while RemDate stays the start date on every row.
                         strsql = strsql & ",'" & Format(DateAdd("d", i, d), "yyyy-MM-dd") & "'"
-                        strsql = strsql & ",'" & Date.Now & "'"
+                        strsql = strsql & ",'" & Format(Date.Now, "yyyy-MM-dd HH:mm:ss") & "'"
                         strsql = strsql & ",'" & IIf(chkremactive.Checked = True, "Y", "N") & "'"
                         strsql = strsql & ",'" & IIf(chkremsend.Checked = True, "Y", "N") & "'"
                         strsql = strsql & ",@MobileNo"
@@ -137,16 +141,16 @@ Partial Public Class frmElmeVex
                         strsql = strsql & "@Title"
                         strsql = strsql & ",@Detail"
                         strsql = strsql & ",'" & p5 & "'"
-                        strsql = strsql & ",'" & Date.Now & "'"
+                        strsql = strsql & ",'" & Format(Date.Now, "yyyy-MM-dd HH:mm:ss") & "'"
                         strsql = strsql & ",'M'"
 
                         d = DateTime.ParseExact(p5.ToString(), "yyyy-MM-dd", Nothing)
                         ' DateAdd with "M" keeps the day of month where it can. Where it can't, it
                         ' clamps to the month's last day, so the 31st plus one month can land on
-                        ' the 30th or the 28th/29th. The Date goes into the SQL text in its
-                        ' default string form.
-                        strsql = strsql & ",'" & DateAdd("M", i, d) & "'"
-                        strsql = strsql & ",'" & Date.Now & "'"
+                        ' the 30th or the 28th/29th. Dates and times go into the SQL text in the
+                        ' yyyy-MM-dd and HH:mm:ss forms, whatever the culture.
+                        strsql = strsql & ",'" & Format(DateAdd("M", i, d), "yyyy-MM-dd") & "'"
+                        strsql = strsql & ",'" & Format(Date.Now, "yyyy-MM-dd HH:mm:ss") & "'"
                         strsql = strsql & ",'" & IIf(chkremactive.Checked = True, "Y", "N") & "'"
                         strsql = strsql & ",'" & IIf(chkremsend.Checked = True, "Y", "N") & "'"
                         strsql = strsql & ",@MobileNo"
@@ -170,12 +174,12 @@ Partial Public Class frmElmeVex
                     strsql = strsql & "@Title"
                     strsql = strsql & ",@Detail"
                     strsql = strsql & ",'" & p5 & "'"
-                    strsql = strsql & ",'" & Date.Now & "'"
+                    strsql = strsql & ",'" & Format(Date.Now, "yyyy-MM-dd HH:mm:ss") & "'"
                     strsql = strsql & ",'Q'"
 
                     d = DateTime.ParseExact(p5.ToString(), "yyyy-MM-dd", Nothing)
-                    strsql = strsql & ",'" & DateAdd("M", 0, d) & "'"
-                    strsql = strsql & ",'" & Date.Now & "'"
+                    strsql = strsql & ",'" & Format(DateAdd("M", 0, d), "yyyy-MM-dd") & "'"
+                    strsql = strsql & ",'" & Format(Date.Now, "yyyy-MM-dd HH:mm:ss") & "'"
                     strsql = strsql & ",'" & IIf(chkremactive.Checked = True, "Y", "N") & "'"
                     strsql = strsql & ",'" & IIf(chkremsend.Checked = True, "Y", "N") & "'"
                     strsql = strsql & ",@MobileNo"
@@ -195,7 +199,7 @@ Partial Public Class frmElmeVex
                         strsql = strsql & "@Title"
                         strsql = strsql & ",@Detail"
                         strsql = strsql & ",'" & p5 & "'"
-                        strsql = strsql & ",'" & Date.Now & "'"
+                        strsql = strsql & ",'" & Format(Date.Now, "yyyy-MM-dd HH:mm:ss") & "'"
                         strsql = strsql & ",'Q'"
 
                         d = DateTime.ParseExact(p5.ToString(), "yyyy-MM-dd", Nothing)
@@ -203,8 +207,8 @@ Partial Public Class frmElmeVex
                         ' before. Month-end clamping in one row therefore never carries into the
                         ' next. A start on the 31st gives a shorter month's last day, then the
                         ' 31st again wherever that month has one.
-                        strsql = strsql & ",'" & DateAdd("M", i * 3, d) & "'"
-                        strsql = strsql & ",'" & Date.Now & "'"
+                        strsql = strsql & ",'" & Format(DateAdd("M", i * 3, d), "yyyy-MM-dd") & "'"
+                        strsql = strsql & ",'" & Format(Date.Now, "yyyy-MM-dd HH:mm:ss") & "'"
                         strsql = strsql & ",'" & IIf(chkremactive.Checked = True, "Y", "N") & "'"
                         strsql = strsql & ",'" & IIf(chkremsend.Checked = True, "Y", "N") & "'"
                         strsql = strsql & ",@MobileNo"
@@ -226,13 +230,13 @@ Partial Public Class frmElmeVex
                     strsql = strsql & "@Title"
                     strsql = strsql & ",@Detail"
                     strsql = strsql & ",'" & p5 & "'"
-                    strsql = strsql & ",'" & Date.Now & "'"
+                    strsql = strsql & ",'" & Format(Date.Now, "yyyy-MM-dd HH:mm:ss") & "'"
                     strsql = strsql & ",'H'"
                     d = DateTime.ParseExact(p5.ToString, "yyyy-MM-dd", Nothing)
 
 
-                    strsql = strsql & ",'" & DateAdd("M", 0, d) & "'"
-                    strsql = strsql & ",'" & Date.Now & "'"
+                    strsql = strsql & ",'" & Format(DateAdd("M", 0, d), "yyyy-MM-dd") & "'"
+                    strsql = strsql & ",'" & Format(Date.Now, "yyyy-MM-dd HH:mm:ss") & "'"
                     strsql = strsql & ",'" & IIf(chkremactive.Checked = True, "Y", "N") & "'"
                     strsql = strsql & ",'" & IIf(chkremsend.Checked = True, "Y", "N") & "'"
                     strsql = strsql & ",@MobileNo"
@@ -252,12 +256,12 @@ Partial Public Class frmElmeVex
                         strsql = strsql & "@Title"
                         strsql = strsql & ",@Detail"
                         strsql = strsql & ",'" & p5 & "'"
-                        strsql = strsql & ",'" & Date.Now & "'"
+                        strsql = strsql & ",'" & Format(Date.Now, "yyyy-MM-dd HH:mm:ss") & "'"
                         strsql = strsql & ",'H'"
 
                         d = DateTime.ParseExact(p5.ToString(), "yyyy-MM-dd", Nothing)
-                        strsql = strsql & ",'" & DateAdd("M", i * 6, d) & "'"
-                        strsql = strsql & ",'" & Date.Now & "'"
+                        strsql = strsql & ",'" & Format(DateAdd("M", i * 6, d), "yyyy-MM-dd") & "'"
+                        strsql = strsql & ",'" & Format(Date.Now, "yyyy-MM-dd HH:mm:ss") & "'"
                         strsql = strsql & ",'" & IIf(chkremactive.Checked = True, "Y", "N") & "'"
                         strsql = strsql & ",'" & IIf(chkremsend.Checked = True, "Y", "N") & "'"
                         strsql = strsql & ",@MobileNo"
@@ -282,16 +286,16 @@ Partial Public Class frmElmeVex
                         strsql = strsql & "@Title"
                         strsql = strsql & ",@Detail"
                         strsql = strsql & ",'" & p5 & "'"
-                        strsql = strsql & ",'" & Date.Now & "'"
+                        strsql = strsql & ",'" & Format(Date.Now, "yyyy-MM-dd HH:mm:ss") & "'"
                         strsql = strsql & ",'Y'"
 
                         d = DateTime.ParseExact(p5.ToString, "yyyy-MM-dd", Nothing)
                         ' The yearly offset is also counted from the start date. A start on the
                         ' leap day falls back to the 28th in years without one.
-                        strsql = strsql & ",'" & DateAdd("yyyy", i, d) & "'"
+                        strsql = strsql & ",'" & Format(DateAdd("yyyy", i, d), "yyyy-MM-dd") & "'"
                         ' In the yearly branch, BeforeTime holds the start date d rather than the
                         ' moment of saving.
-                        strsql = strsql & ",'" & d & "'"
+                        strsql = strsql & ",'" & Format(d, "yyyy-MM-dd") & "'"
                         strsql = strsql & ",'" & IIf(chkremactive.Checked = True, "Y", "N") & "'"
                         strsql = strsql & ",'" & IIf(chkremsend.Checked = True, "Y", "N") & "'"
                         strsql = strsql & ",@MobileNo"
@@ -324,10 +328,10 @@ Partial Public Class frmElmeVex
                         strsql = strsql & "@Title"
                         strsql = strsql & ",@Detail"
                         strsql = strsql & ",'" & p5 & "'"
-                        strsql = strsql & ",'" & Date.Now & "'"
+                        strsql = strsql & ",'" & Format(Date.Now, "yyyy-MM-dd HH:mm:ss") & "'"
                         strsql = strsql & ",'O'"
                         strsql = strsql & ",'" & p5 & "'"
-                        strsql = strsql & ",'" & Date.Now & "'"
+                        strsql = strsql & ",'" & Format(Date.Now, "yyyy-MM-dd HH:mm:ss") & "'"
                         strsql = strsql & ",'" & IIf(chkremactive.Checked = True, "Y", "N") & "'"
                         strsql = strsql & ",'" & IIf(chkremsend.Checked = True, "Y", "N") & "'"
                         strsql = strsql & ",@MobileNo"
@@ -352,12 +356,12 @@ Partial Public Class frmElmeVex
                             strsql = strsql & "@Title"
                             strsql = strsql & ",@Detail"
                             strsql = strsql & ",'" & p5 & "'"
-                            strsql = strsql & ",'" & Date.Now & "'"
+                            strsql = strsql & ",'" & Format(Date.Now, "yyyy-MM-dd HH:mm:ss") & "'"
                             strsql = strsql & ",'D'"
 
                             d = DateTime.ParseExact(p5.ToString(), "yyyy-MM-dd", Nothing)
                             strsql = strsql & ",'" & Format(DateAdd("d", i, d), "yyyy-MM-dd") & "'"
-                            strsql = strsql & ",'" & Date.Now & "'"
+                            strsql = strsql & ",'" & Format(Date.Now, "yyyy-MM-dd HH:mm:ss") & "'"
                             strsql = strsql & ",'" & IIf(chkremactive.Checked = True, "Y", "N") & "'"
                             strsql = strsql & ",'" & IIf(chkremsend.Checked = True, "Y", "N") & "'"
                             strsql = strsql & ",@MobileNo"
@@ -380,12 +384,12 @@ Partial Public Class frmElmeVex
                             strsql = strsql & "@Title"
                             strsql = strsql & ",@Detail"
                             strsql = strsql & ",'" & p5 & "'"
-                            strsql = strsql & ",'" & Date.Now & "'"
+                            strsql = strsql & ",'" & Format(Date.Now, "yyyy-MM-dd HH:mm:ss") & "'"
                             strsql = strsql & ",'M'"
 
                             d = DateTime.ParseExact(p5.ToString(), "yyyy-MM-dd", Nothing)
-                            strsql = strsql & ",'" & DateAdd("M", i, d) & "'"
-                            strsql = strsql & ",'" & Date.Now & "'"
+                            strsql = strsql & ",'" & Format(DateAdd("M", i, d), "yyyy-MM-dd") & "'"
+                            strsql = strsql & ",'" & Format(Date.Now, "yyyy-MM-dd HH:mm:ss") & "'"
                             strsql = strsql & ",'" & IIf(chkremactive.Checked = True, "Y", "N") & "'"
                             strsql = strsql & ",'" & IIf(chkremsend.Checked = True, "Y", "N") & "'"
                             strsql = strsql & ",@MobileNo"
@@ -406,12 +410,12 @@ Partial Public Class frmElmeVex
                         strsql = strsql & "@Title"
                         strsql = strsql & ",@Detail"
                         strsql = strsql & ",'" & p5 & "'"
-                        strsql = strsql & ",'" & Date.Now & "'"
-                        strsql = strsql & ",'" & cboremoption.Text & "'"
+                        strsql = strsql & ",'" & Format(Date.Now, "yyyy-MM-dd HH:mm:ss") & "'"
+                        strsql = strsql & ",'Q'"
 
                         d = DateTime.ParseExact(p5.ToString(), "yyyy-MM-dd", Nothing)
-                        strsql = strsql & ",'" & DateAdd("M", 0, d) & "'"
-                        strsql = strsql & ",'" & Date.Now & "'"
+                        strsql = strsql & ",'" & Format(DateAdd("M", 0, d), "yyyy-MM-dd") & "'"
+                        strsql = strsql & ",'" & Format(Date.Now, "yyyy-MM-dd HH:mm:ss") & "'"
                         strsql = strsql & ",'" & IIf(chkremactive.Checked = True, "Y", "N") & "'"
                         strsql = strsql & ",'" & IIf(chkremsend.Checked = True, "Y", "N") & "'"
                         strsql = strsql & ",@MobileNo"
@@ -431,12 +435,12 @@ Partial Public Class frmElmeVex
                             strsql = strsql & "@Title"
                             strsql = strsql & ",@Detail"
                             strsql = strsql & ",'" & p5 & "'"
-                            strsql = strsql & ",'" & Date.Now & "'"
+                            strsql = strsql & ",'" & Format(Date.Now, "yyyy-MM-dd HH:mm:ss") & "'"
                             strsql = strsql & ",'Q'"
 
                             d = DateTime.ParseExact(p5.ToString(), "yyyy-MM-dd", Nothing)
-                            strsql = strsql & ",'" & DateAdd("M", i * 3, d) & "'"
-                            strsql = strsql & ",'" & Date.Now & "'"
+                            strsql = strsql & ",'" & Format(DateAdd("M", i * 3, d), "yyyy-MM-dd") & "'"
+                            strsql = strsql & ",'" & Format(Date.Now, "yyyy-MM-dd HH:mm:ss") & "'"
                             strsql = strsql & ",'" & IIf(chkremactive.Checked = True, "Y", "N") & "'"
                             strsql = strsql & ",'" & IIf(chkremsend.Checked = True, "Y", "N") & "'"
                             strsql = strsql & ",@MobileNo"
@@ -456,13 +460,13 @@ Partial Public Class frmElmeVex
                         strsql = strsql & "@Title"
                         strsql = strsql & ",@Detail"
                         strsql = strsql & ",'" & p5 & "'"
-                        strsql = strsql & ",'" & Date.Now & "'"
-                        strsql = strsql & ",'" & cboremoption.Text & "'"
+                        strsql = strsql & ",'" & Format(Date.Now, "yyyy-MM-dd HH:mm:ss") & "'"
+                        strsql = strsql & ",'H'"
 
                         d = DateTime.ParseExact(p5.ToString, "yyyy-MM-dd", Nothing)
 
-                        strsql = strsql & ",'" & DateAdd("M", 0, d) & "'"
-                        strsql = strsql & ",'" & Date.Now & "'"
+                        strsql = strsql & ",'" & Format(DateAdd("M", 0, d), "yyyy-MM-dd") & "'"
+                        strsql = strsql & ",'" & Format(Date.Now, "yyyy-MM-dd HH:mm:ss") & "'"
                         strsql = strsql & ",'" & IIf(chkremactive.Checked = True, "Y", "N") & "'"
                         strsql = strsql & ",'" & IIf(chkremsend.Checked = True, "Y", "N") & "'"
                         strsql = strsql & ",@MobileNo"
@@ -482,12 +486,12 @@ Partial Public Class frmElmeVex
                             strsql = strsql & "@Title"
                             strsql = strsql & ",@Detail"
                             strsql = strsql & ",'" & p5 & "'"
-                            strsql = strsql & ",'" & Date.Now & "'"
+                            strsql = strsql & ",'" & Format(Date.Now, "yyyy-MM-dd HH:mm:ss") & "'"
                             strsql = strsql & ",'H'"
 
                             d = DateTime.ParseExact(p5.ToString(), "yyyy-MM-dd", Nothing)
-                            strsql = strsql & ",'" & DateAdd("M", i * 6, d) & "'"
-                            strsql = strsql & ",'" & Date.Now & "'"
+                            strsql = strsql & ",'" & Format(DateAdd("M", i * 6, d), "yyyy-MM-dd") & "'"
+                            strsql = strsql & ",'" & Format(Date.Now, "yyyy-MM-dd HH:mm:ss") & "'"
                             strsql = strsql & ",'" & IIf(chkremactive.Checked = True, "Y", "N") & "'"
                             strsql = strsql & ",'" & IIf(chkremsend.Checked = True, "Y", "N") & "'"
                             strsql = strsql & ",@MobileNo"
@@ -511,12 +515,12 @@ Partial Public Class frmElmeVex
                             strsql = strsql & "@Title"
                             strsql = strsql & ",@Detail"
                             strsql = strsql & ",'" & p5 & "'"
-                            strsql = strsql & ",'" & Date.Now & "'"
+                            strsql = strsql & ",'" & Format(Date.Now, "yyyy-MM-dd HH:mm:ss") & "'"
                             strsql = strsql & ",'Y'"
 
                             d = DateTime.ParseExact(p5.ToString, "yyyy-MM-dd", Nothing)
-                            strsql = strsql & ",'" & DateAdd("yyyy", i, d) & "'"
-                            strsql = strsql & ",'" & d & "'"
+                            strsql = strsql & ",'" & Format(DateAdd("yyyy", i, d), "yyyy-MM-dd") & "'"
+                            strsql = strsql & ",'" & Format(d, "yyyy-MM-dd") & "'"
                             strsql = strsql & ",'" & IIf(chkremactive.Checked = True, "Y", "N") & "'"
                             strsql = strsql & ",'" & IIf(chkremsend.Checked = True, "Y", "N") & "'"
                             strsql = strsql & ",@MobileNo"

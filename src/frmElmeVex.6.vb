@@ -13,7 +13,7 @@ Partial Public Class frmElmeVex
 
 
     Private Sub btnbrws_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnbrws.Click
-        Me.OpenFileDialog1.ShowDialog()
+        If Me.OpenFileDialog1.ShowDialog() <> DialogResult.OK Then Exit Sub
         txtfilepath.Text = OpenFileDialog1.FileName
         Importsheet(txtfilepath.Text)
     End Sub
@@ -23,6 +23,7 @@ Partial Public Class frmElmeVex
     ''' btnload_Click.
     ''' </summary>
     Public Sub Importsheet(ByVal pathname As String)
+        If objExcel IsNot Nothing Then objExcel.Quit()
         objExcel = CType(CreateObject("Excel.Application"), Microsoft.Office.Interop.Excel.Application)
         objWorkBook = objExcel.Workbooks.Open(pathname)
         chkexecsheet.Items.Clear()
@@ -42,7 +43,7 @@ Partial Public Class frmElmeVex
         Dim path_ As String = OpenFileDialog1.FileName
         Ext_ = Path.GetExtension(path_)
         Dim ConStrAccExcel As String = "Provider=Microsoft.JET.OLEDB.4.0;Data Source={0};Extended Properties='Excel 8.0;HDR={1}'"
-        Dim ConStrWinExcel As String = "Provider=Microsoft.ACE.OLEDB.12.0;Data Source={0};Extended Properties='Excel 8.0;HDR={1}'"
+        Dim ConStrWinExcel As String = "Provider=Microsoft.ACE.OLEDB.12.0;Data Source={0};Extended Properties='Excel 12.0 Xml;HDR={1}'"
         ' HDR=yes makes the first sheet row the column names. The save step reads the GroupName,
         ' contactname and ContactNo columns by those names.
         Dim data_source As String = "yes"
@@ -294,6 +295,8 @@ Partial Public Class frmElmeVex
 #End Region
     Private Sub dgConView_CellClick(ByVal sender As System.Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs) Handles dgConView.CellClick
         With dgConView
+            ' The birthday and anniversary views list no contact to edit.
+            If Not .Columns.Contains("AreaName") Then Exit Sub
             txtContactName.Text = .CurrentRow.Cells("ContactName").Value.ToString
             txtContactName.Tag = .CurrentRow.Cells("ContactId").Value.ToString
             txtAreaName.Text = .CurrentRow.Cells("AreaName").Value.ToString

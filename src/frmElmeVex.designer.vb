@@ -1661,7 +1661,7 @@ Partial Class frmElmeVex
         '
         'dtpSchDate
         '
-        Me.dtpSchDate.CustomFormat = "yyyy-MM-dd hh:mm:ss"
+        Me.dtpSchDate.CustomFormat = "yyyy-MM-dd HH:mm:ss"
         Me.dtpSchDate.Format = System.Windows.Forms.DateTimePickerFormat.Custom
         Me.dtpSchDate.Location = New System.Drawing.Point(91, 5)
         Me.dtpSchDate.Margin = New System.Windows.Forms.Padding(2)

@@ -10,6 +10,10 @@ Namespace Microsoft.Office.Interop.Excel
 
     Public Class Application
         Public ReadOnly Workbooks As New Workbooks
+
+        ' Each workbook is read whole at Open, so there is no process or open file to end.
+        Public Sub Quit()
+        End Sub
     End Class
 
     <ComVisible(True), ProgId("Excel.Application")>

@@ -88,6 +88,8 @@ Public Class ContactTests
         Click(form.BtnBirthDayview)
         Assert.Equal({"Deepa"}, Column(form.dgConView, "contactname"))
         Assert.Equal({"27/02/1990"}, Column(form.dgConView, "DateofBirth"))
+        Raise(form.dgConView, "OnCellClick", New DataGridViewCellEventArgs(1, 0))
+        Assert.Equal("", Find(Of TextBox)(form, "txtContactName").Text)
         Assert.Equal("ElmeVex Demo Mr./Mrs. [CONTACTNAME] Wish you a Many More Happy Return of the Day", Find(Of TextBox)(form, "txtContactSMSDet").Text)
         form.DtpAnnv.Value = #2/27/2026#
         Click(form.BtnAnniView)
@@ -133,25 +135,40 @@ Public Class ContactTests
         form.cboremgroup.Text = group
         Raise(form.cboremgroup, "OnLostFocus", EventArgs.Empty)
         form.chkremdgroup.SetItemChecked(0, True)
-        form.txtremphone.Text = "9000000042"
-        Raise(form.txtremphone, "OnKeyDown", New KeyEventArgs(Keys.Enter))
-        form.txtremmsg.Text = "Renew the policy"
-        form.cboremoption.Text = "DAILY"
-        form.cboremrepet.Text = "3"
-        Assert.Equal({" Saved"}, Boxes(form.btnremsave))
+        ' Types the number into the phone list, fills the form and saves; returns the boxes shown.
+        Dim save = Function(number As String, message As String, [option] As String, repeat As String)
+                       form.txtremphone.Text = number
+                       Raise(form.txtremphone, "OnKeyDown", New KeyEventArgs(Keys.Enter))
+                       form.txtremmsg.Text = message
+                       form.cboremoption.Text = [option]
+                       form.cboremrepet.Text = repeat
+                       Return Boxes(form.btnremsave)
+                   End Function
         Const Saved As String = "select RemOption, BeforeDate from Reminder where MobileNo = @p0 order by BeforeDate"
-        Assert.Equal({"D", "D", "D"}, Query(Saved, "9000000041").Rows.Cast(Of DataRow)().Select(Function(row) row("RemOption").ToString()))
+        Dim options = Function(number As String) Query(Saved, number).Rows.Cast(Of DataRow)().Select(Function(row) row("RemOption").ToString())
+        Assert.Equal({" Saved"}, save("9000000042", "Renew the policy", "DAILY", "3"))
+        Assert.Equal({"D", "D", "D"}, options("9000000041"))
         Assert.Equal(Date.Today.AddDays(3), Query(Saved, "9000000042").Rows(2)("BeforeDate"))
         Assert.Empty(Items(form.listremphone))
 
-        form.txtremphone.Text = "9000000043"
-        Raise(form.txtremphone, "OnKeyDown", New KeyEventArgs(Keys.Enter))
-        form.txtremmsg.Text = "Service the car"
-        form.cboremoption.Text = "QUARTELY"
-        form.cboremrepet.Text = "2"
-        Assert.Equal({" Saved"}, Boxes(form.btnremsave))
-        Assert.Equal(3, Query(Saved, "9000000043").Rows.Count)
-        Assert.Contains("QUARTELY", Query(Saved, "9000000043").Rows.Cast(Of DataRow)().Select(Function(row) row("RemOption").ToString()))
+        Assert.Equal({" Saved"}, save("9000000043", "Service the car", "QUARTELY", "2"))
+        Assert.Equal({"Q", "Q", "Q"}, options("9000000043"))
+        Assert.Equal({" Saved"}, save("9000000044", "Pay the premium", "HALFLY", "1"))
+        Assert.Equal({"H", "H"}, options("9000000044"))
+
+        ' Under a day-first culture the dates still go in as the server reads them.
+        form.dtprem.Value = #3/29/2026#
+        Dim culture As Globalization.CultureInfo = Threading.Thread.CurrentThread.CurrentCulture
+        Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("en-GB")
+        Try
+            Assert.Equal({" Saved"}, save("9000000045", "Pay the rent", "MONTHLY", "1"))
+        Finally
+            Threading.Thread.CurrentThread.CurrentCulture = culture
+        End Try
+        Assert.Equal(Of Object)(#4/29/2026#, Query(Saved, "9000000045").Rows(0)("BeforeDate"))
+
+        Assert.Equal({"Select the Option and Repeat"}, save("9000000046", "Water the plants", "DAILY", ""))
+        Assert.Equal({"9000000046"}, Items(form.listremphone))
 
         form.txtremmsg.Text = ""
         Assert.Equal({"Enter Detail Here"}, Boxes(form.btnremsave))

@@ -47,7 +47,7 @@ Public Class ExcelTests
 
         form.chkLstContentCol.SetItemChecked(1, True)
         Click(form.BtnContentLoad)
-        Assert.Equal({"Ravi", "Mala", "Ravi", "Short"}, Items(form.chkLstContentVal))
+        Assert.Equal({"Ravi", "Mala", "Ravi", "Short", "Nila"}, Items(form.chkLstContentVal))
     End Sub
 
     <Fact>
@@ -66,8 +66,10 @@ Public Class ExcelTests
         Dim old As String = NewGroup({"Old", "9000000099"})
         Dim form As frmElmeVex = Open()
         form.TCSMS.SelectedTab = form.TabPage2
-        form.OpenFileDialog1.FileName = Book
         Boxes(form.btnbrws)
+        Assert.Empty(Items(form.chkexecsheet))
+        form.OpenFileDialog1.FileName = Book
+        Boxes(form.btnbrws, accept:=True)
         Assert.Equal({"Numbers", "Contacts"}, Items(form.chkexecsheet))
         form.chkexecsheet.SelectedIndex = 1
         Click(form.btnload)

@@ -16,11 +16,12 @@ Public Class SendTests
         Assert.Equal({2, 0}, {CInt(rows.Rows(0)("Credit")), CInt(rows.Rows(0)("DelStatus"))})
 
         form.chkSchedule.Checked = True
-        form.dtpSchDate.Value = #1/2/2027 10:30:00 AM#
-        text = Unique("Later")
+        form.dtpSchDate.Value = #1/2/2027 3:30:00 PM#
+        Assert.Equal("2027-01-02 15:30:00", form.dtpSchDate.Text)
+        text = Unique("Tea & coffee #1 + café at")
         form.txtMessage.Text = text
         Click(form.BtnSend)
-        Assert.Equal(#1/2/2027 10:30:00 AM#, Query(Sent, text).Rows(0)("senddate"))
+        Assert.Equal(#1/2/2027 3:30:00 PM#, Query(Sent, text).Rows(0)("senddate"))
 
         form.chkSchedule.Checked = False
         form.chkLongMessage.Checked = True
@@ -68,13 +69,14 @@ Public Class SendTests
     Public Sub PendingReSendSendsTheDueTenDigitNumbersAndDeletesOnlyThose()
         Dim form As frmElmeVex = Open()
         Dim text As String = Unique("Queued")
-        Const Queue As String = "insert into SendDetail(userid, MobileNo, MsgDet, SMSDate, SMSTime) values ('ElmeVex Demo', @p0, @p1, @p2, '01:00')"
-        Execute(Queue, "9444444401", text, Date.Today.AddDays(-1))
-        Execute(Queue, "944444440299", text, Date.Today.AddDays(-1))
-        Execute(Queue, "9444444403", text, Date.Today.AddDays(1))
+        Const Queue As String = "insert into SendDetail(userid, MobileNo, MsgDet, SMSDate, SMSTime) values ('ElmeVex Demo', @p0, @p1, @p2, @p3)"
+        Execute(Queue, "9444444401", text, Date.Today.AddDays(-1), "01:00")
+        Execute(Queue, "944444440299", text, Date.Today.AddDays(-1), "01:00")
+        Execute(Queue, "9444444404", text, Date.Today.AddDays(-1), "23:59")
+        Execute(Queue, "9444444403", text, Date.Today.AddDays(1), "01:00")
         form.TCSMS.SelectedTab = form.TpReport
         Click(form.BtnPendingResend)
-        Assert.Equal({"9444444401"}, Numbers(Query(Sent, text)))
+        Assert.Equal({"9444444401", "9444444404"}, Numbers(Query(Sent, text)))
         Assert.Equal({"944444440299", "9444444403"}, Numbers(Query("select MobileNo from SendDetail where MsgDet = @p0 order by MobileNo", text)))
     End Sub
 

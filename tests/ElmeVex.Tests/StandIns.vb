@@ -67,15 +67,17 @@ Public Module Ui
         handler.Invoke(control, New Object() {e})
     End Sub
 
-    ' Raises the event, and returns the texts of the message boxes it opened.
-    Public Function Boxes(ByVal control As Control, Optional ByVal method As String = "OnClick", Optional ByVal e As EventArgs = Nothing) As List(Of String)
+    ' Raises the event, and returns the texts of the message boxes it opened: each is closed, or
+    ' with accept, its accept button is clicked (a file dialog's Open, taking the FileName set).
+    Public Function Boxes(ByVal control As Control, Optional ByVal method As String = "OnClick", Optional ByVal e As EventArgs = Nothing,
+                          Optional ByVal accept As Boolean = False) As List(Of String)
         Dim texts As New List(Of String)
         Dim timer As New Timer With {.Interval = 100}
         AddHandler timer.Tick, Sub()
                                    For Each box As Form In Application.OpenForms.Cast(Of Form)().Where(Function(f) f.Modal).ToList()
                                        Dim text As FieldInfo = box.GetType().GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance)
                                        texts.Add(If(text Is Nothing, box.Text, CStr(text.GetValue(box))))
-                                       box.Close()
+                                       If accept Then box.AcceptButton.PerformClick() Else box.Close()
                                    Next
                                End Sub
         timer.Start()

@@ -9,6 +9,7 @@ Public Class StartTests
         Assert.Equal("ElmeVex Demo", form.Text)
         Assert.Equal("Welcome to BULK SMS", form.lblMessage.Text)
         Assert.Equal((top + 1).ToString(), form.txtGroupID.Text)
+        Assert.Equal("sa", New SqlClient.SqlConnectionStringBuilder(strcn).UserID)
     End Sub
 
     <Fact>

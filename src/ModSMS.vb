@@ -84,6 +84,7 @@ Module ModSMS
             End If
             Return comDT
         Catch ex As Exception
+            If cnget = False Then cn.Close()
             MsgBox(ex.StackTrace, , )
             Return New DataTable
         End Try
@@ -120,6 +121,7 @@ Module ModSMS
             If cnget = False Then cn.Close()
             Return retval
         Catch ex As Exception
+            If cnget = False Then cn.Close()
             MsgBox(ex.StackTrace, , )
             Return Nothing
         End Try
@@ -182,6 +184,7 @@ Module ModSMS
                 CType(Sender, CheckedListBox).Items.Add(dt.Rows(i).Item(field))
             Next
         End If
+        Return True
     End Function
     Public Function Encryption(ByVal strPassword As String) As String
         Dim strReversedPassword As String

@@ -131,12 +131,14 @@ Partial Public Class frmElmeVex
         FillCombo("Select GroupName from GroupDetail where userid = '" & Replace(WapUserid, "'", "''") & "'", cboGroupName, "GroupName", True, True)
         FillCombo("Select GroupName from GroupDetail where userid = '" & Replace(WapUserid, "'", "''") & "'", cboAddGroupName, "GroupName", True, True)
         FillCombo("Select GroupName from GroupDetail where userid = '" & Replace(WapUserid, "'", "''") & "'", cboremgroup, "GroupName", True, True)
+        cboremrepet.Items.Clear()
         For i As Integer = 0 To 500
             cboremrepet.Items.Add(i)
         Next
         cboTextMode.Items.Clear()
         cboTextMode.Items.Add("TEXT") : cboTextMode.Items.Add("UNICODE")
         cboTextMode.Text = "TEXT"
+        cboremoption.Items.Clear()
         cboremoption.Items.Add("ONCE") : cboremoption.Items.Add("DAILY") : cboremoption.Items.Add("MONTHLY")
         cboremoption.Items.Add("QUARTELY") : cboremoption.Items.Add("HALFLY") : cboremoption.Items.Add("YEARLY")
         progrem.Value = 0
@@ -369,7 +371,7 @@ Partial Public Class frmElmeVex
             sql = sql & "@MobileNo"
             sql = sql & ",'" & Replace(msg, "'", "''") & "'"
             sql = sql & ",'" & Format(Today.Date, "yyyy-MM-dd") & "'"
-            sql = sql & ",'" & Format(Date.Now, "hh:mm") & "'"
+            sql = sql & ",'" & Format(Date.Now, "HH:mm") & "'"
             sql += ",'" & IIf(MobileAccess = True, "M", "W") & "'"
             sql += ")"
             cmd = New SqlCommand(sql, conmaster)
@@ -384,7 +386,7 @@ Partial Public Class frmElmeVex
                 sql = sql & "@MobileNo"
                 sql = sql & ",'" & Replace(Mid(tmpstr, 1, 159), "'", "''") & "'"
                 sql = sql & ",'" & Format(Today.Date, "yyyy-MM-dd") & "'"
-                sql = sql & ",'" & Format(Date.Now, "hh:mm") & "'"
+                sql = sql & ",'" & Format(Date.Now, "HH:mm") & "'"
                 sql += ",'" & IIf(MobileAccess = True, "M", "W") & "'"
                 sql += ")"
                 cmd = New SqlCommand(sql, conmaster)

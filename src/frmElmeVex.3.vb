@@ -213,6 +213,7 @@ Partial Public Class frmElmeVex
 
             Dim streamReader As StreamReader = New StreamReader(webStream)
             MyMsg = streamReader.ReadToEnd()
+            res.Close()
             If InStr(MyMsg, "SUCCESSFULLY") <> 0 Then
                 Return True
             Else
@@ -243,7 +244,7 @@ Partial Public Class frmElmeVex
                 sql = sql & ",@MsgDet"
             End If
             sql = sql & ",'" & Format(Today.Date, "yyyy-MM-dd") & "'"
-            sql = sql & ",'" & Format(Date.Now, "hh:mm") & "'"
+            sql = sql & ",'" & Format(Date.Now, "HH:mm") & "'"
             sql = sql & ",@TextMode"
             sql = sql & ")"
             InsertSMS = New SqlClient.SqlCommand
@@ -318,7 +319,7 @@ Partial Public Class frmElmeVex
     'Browse Excel File
     Private Sub BtnBrowse_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BtnBrowse.Click
         chkRemoveDup.Checked = True
-        OpenFileDialog1.ShowDialog()
+        If OpenFileDialog1.ShowDialog() <> DialogResult.OK Then Exit Sub
         txtExcelFile.Text = OpenFileDialog1.FileName
         ImportSheets(txtExcelFile.Text)
     End Sub

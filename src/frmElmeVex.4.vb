@@ -522,8 +522,8 @@ Partial Public Class frmElmeVex
         Dim GroupName As Integer
 
 
-        ' Unlike viewGrid, this lookup uses the group name alone.
-        GroupName = ReturnDtVal("Select Groupid from GroupDetail where GroupName ='" & Replace(cboAddGroupName.Text, "'", "''") & "'", "Groupid", Nothing, False, Nothing, False)
+        ' As in viewGrid, the group id is looked up by group name and user id.
+        GroupName = ReturnDtVal("Select Groupid from GroupDetail where GroupName ='" & Replace(cboAddGroupName.Text, "'", "''") & "' and userid = '" & Replace(WapUserid, "'", "''") & "'", "Groupid", Nothing, False, Nothing, False)
 
         If conmaster.State <> ConnectionState.Open Then
             conmaster.Open()
@@ -566,7 +566,7 @@ Partial Public Class frmElmeVex
                 msg = incomingMessages(idx).Data
                 rdMode = incomingMessages(idx).Status
                 MsgBox(rdMode.ToString())
-                comm.DeleteMessage(idx, rdMemLoc)
+                comm.DeleteMessage(incomingMessages(idx).Index, rdMemLoc)
             Next
 
             ' Show the new message if any message has been received

@@ -60,6 +60,7 @@ Partial Public Class frmElmeVex
                 ConStr = String.Format(ConStrWinExcel, path_, data_source)
                 Exit Select
         End Select
+        If ConStr = String.Empty Then Message("Select an Excel File") : Exit Sub
 
         'Here we are applying Query 
         Dim TableName As String
@@ -181,8 +182,10 @@ Partial Public Class frmElmeVex
                 End With
             Next
 
-            ctCmd = New SqlCommand(ContactSqlString, conmaster)
-            ctCmd.ExecuteNonQuery()
+            If ContactSqlString <> "" Then
+                ctCmd = New SqlCommand(ContactSqlString, conmaster)
+                ctCmd.ExecuteNonQuery()
+            End If
             conmaster.Close()
 
             Call ClearForm()

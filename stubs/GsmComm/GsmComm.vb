@@ -50,6 +50,7 @@ Namespace GsmComm.GsmCommunication
 
     Public Class DecodedShortMessage
         Public Data As GsmComm.PduConverter.SmsPdu
+        Public Index As Integer
         Public Status As PhoneMessageStatus
     End Class
 

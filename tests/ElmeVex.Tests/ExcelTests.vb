@@ -20,8 +20,10 @@ Public Class ExcelTests
     Public Sub FromExcelListsColumnsAndNumbersSendsToTheCheckedOnesAndLoadsContent()
         Dim form As frmElmeVex = Open()
         form.TCSMS.SelectedTab = form.TPExcel
-        form.OpenFileDialog1.FileName = Book
         Boxes(form.BtnBrowse)
+        Assert.Equal("", form.txtExcelFile.Text)
+        form.OpenFileDialog1.FileName = Book
+        Boxes(form.BtnBrowse, accept:=True)
         Assert.Equal(Book, form.txtExcelFile.Text)
         Assert.Equal({"Numbers", "Contacts"}, Items(form.chkLstExcelSheet))
         form.chkLstExcelSheet.SetItemChecked(0, True)

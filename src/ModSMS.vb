@@ -12,7 +12,7 @@ Module ModSMS
     Public A_Userid As Integer
     Public start_Process As Boolean = False
     Public dbmast As New SqlConnection
-    Public Wabcon As New SqlConnection
+    Public WapCon As New SqlConnection
     Public roundOff As Double
     Public Sub dbConnection()
         Dim objfs As New IO.FileStream(Application.StartupPath & "\Access.nmi", IO.FileMode.Open)
@@ -32,9 +32,9 @@ Module ModSMS
         Dim strmast As String
         strmast = String.Format("Persist Security Info = False;Data Source ={0};Initial Catalog =SmsDb;user id ={1};password={2}; Connection Timeout=10000", dbServer, dbuserid, dbpwd)
         dbmast = New SqlConnection(strmast)
-        Dim strwabcon As String
-        strwabcon = String.Format("Persist Security Info = False;Data Source ={0};Initial Catalog =SmsDb;user id ={1};password={2}; Connection Timeout=10000", dbServer, dbuserid, dbpwd)
-        Wabcon = New SqlConnection(strwabcon)
+        Dim strWapCon As String
+        strWapCon = String.Format("Persist Security Info = False;Data Source ={0};Initial Catalog =SmsDb;user id ={1};password={2}; Connection Timeout=10000", dbServer, dbuserid, dbpwd)
+        WapCon = New SqlConnection(strWapCon)
     End Sub
     Public Sub TextClear(ByVal obj As Object)
         Dim itm As Object
@@ -147,12 +147,12 @@ Module ModSMS
 
     Public Function RtnMaxID(ByVal TableName As String, ByVal ColName As String) As String
         Dim DT As DataTable
-        Dim Mid As String = ""
+        Dim MaxID As String = ""
         Dim strsql As String = "select isnull(max(" & ColName & "),0) + 1  as MaxID from " & TableName & ""
         DT = New DataTable
         DT = ReturnDT(strsql)
-        If DT.Rows.Count > 0 Then Mid = DT.Rows(0).Item("Maxid").ToString
-        RtnMaxID = Mid
+        If DT.Rows.Count > 0 Then MaxID = DT.Rows(0).Item("Maxid").ToString
+        RtnMaxID = MaxID
     End Function
     Public Function FillCombo(ByVal str As String, _
                             ByVal Sender As Object, _

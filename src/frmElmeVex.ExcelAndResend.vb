@@ -20,7 +20,7 @@ Partial Public Class frmElmeVex
         Dim xlWorkSheet As excel.Worksheet
 
         For Each sheet In chkLstExcelSheet.CheckedItems
-            ExcelDT = ImportAttendence(txtExcelFile.Text, sheet)
+            ExcelDT = ReadSheet(txtExcelFile.Text, sheet)
             xlApp = New excel.Application
             xlWorkBook = xlApp.Workbooks.Open(txtExcelFile.Text)
             xlWorkSheet = xlWorkBook.Worksheets(sheet)
@@ -389,15 +389,15 @@ Partial Public Class frmElmeVex
             chkLstContentCol.Items.Clear()
             ' First Row is the column name so we start at two.
 
-            Dim firstname As excel.Range
+            Dim mobileCell As excel.Range
 
 
             For i = 2 To objRange.Rows.Count
 
-                firstname = objRange.Cells(i, 1)
+                mobileCell = objRange.Cells(i, 1)
                 ' Column 1 holds the mobile number. Rows whose value is not exactly 10 characters
                 ' are skipped.
-                If Len(CStr(firstname.value)) = 10 Then
+                If Len(CStr(mobileCell.value)) = 10 Then
                     'Create the Message to Send
                     sendSmsMsg = ""
                     For k = 2 To objRange.Columns.Count
@@ -408,8 +408,8 @@ Partial Public Class frmElmeVex
                         ' row "Pen", "5" give "Item Pen Qty 5 ".
                         sendSmsMsg = sendSmsMsg & Col1.value & " " & Col2.value & " "
                     Next
-                    sendSMS = Wap_SendSMS(sendSmsMsg, firstname.value)
-                    Message("Message Send to :" & firstname.value)
+                    sendSMS = Wap_SendSMS(sendSmsMsg, mobileCell.value)
+                    Message("Message Send to :" & mobileCell.value)
                 End If
             Next
             xlApp.Quit()
@@ -451,13 +451,13 @@ Partial Public Class frmElmeVex
         sql = sql & " group by convert(varchar(12),sendDate,103),day(senddate),month(senddate),year(senddate)"
         sql = sql & " oRDER BY Year(senddate),month(Senddate),day(senddate)"
 
-        If Wabcon.State <> ConnectionState.Open Then
-            Wabcon.Open()
+        If WapCon.State <> ConnectionState.Open Then
+            WapCon.Open()
         End If
 
         Dim rptDA As New SqlDataAdapter
 
-        rptDA = New SqlDataAdapter(sql, Wabcon)
+        rptDA = New SqlDataAdapter(sql, WapCon)
         ' Appending "" turns a Nothing user id into an empty string.
         rptDA.SelectCommand.Parameters.AddWithValue("@userid", WapUserid & "")
 
@@ -482,12 +482,12 @@ Partial Public Class frmElmeVex
         Dim sql As String
         Dim rowcnt As Integer
         Dim style As DataGridViewCellStyle
-        Dim GroupName As Integer
+        Dim GroupId As Integer
 
         ' The group id is looked up by group name and user id.
-        GroupName = ReturnDtVal("Select Groupid from GroupDetail where GroupName ='" & Replace(cboAddGroupName.Text, "'", "''") & "' and userid = '" & Replace(WapUserid, "'", "''") & "'", "Groupid", Nothing, False, Nothing, False)
+        GroupId = ReturnDtVal("Select Groupid from GroupDetail where GroupName ='" & Replace(cboAddGroupName.Text, "'", "''") & "' and userid = '" & Replace(WapUserid, "'", "''") & "'", "Groupid", Nothing, False, Nothing, False)
 
-        sql = "select contactid,contactname,AreaName,contactno,ChkDob,dob,ChkAnnv,AnniDate from contactdetail where groupid='" & GroupName & "' and userid = '" & Replace(WapUserid, "'", "''") & "' order by contactname"
+        sql = "select contactid,contactname,AreaName,contactno,ChkDob,dob,ChkAnnv,AnniDate from contactdetail where groupid='" & GroupId & "' and userid = '" & Replace(WapUserid, "'", "''") & "' order by contactname"
 
         contactTab = New DataTable
 
@@ -519,11 +519,11 @@ Partial Public Class frmElmeVex
     Private Sub btnDelete_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnDelete.Click
 
         Dim sqlcom As SqlCommand
-        Dim GroupName As Integer
+        Dim GroupId As Integer
 
 
         ' As in viewGrid, the group id is looked up by group name and user id.
-        GroupName = ReturnDtVal("Select Groupid from GroupDetail where GroupName ='" & Replace(cboAddGroupName.Text, "'", "''") & "' and userid = '" & Replace(WapUserid, "'", "''") & "'", "Groupid", Nothing, False, Nothing, False)
+        GroupId = ReturnDtVal("Select Groupid from GroupDetail where GroupName ='" & Replace(cboAddGroupName.Text, "'", "''") & "' and userid = '" & Replace(WapUserid, "'", "''") & "'", "Groupid", Nothing, False, Nothing, False)
 
         If conmaster.State <> ConnectionState.Open Then
             conmaster.Open()
@@ -532,7 +532,7 @@ Partial Public Class frmElmeVex
 
         sql = "delete from contactdetail where groupid=@groupid and contactid=@contactid"
         sqlcom = New SqlCommand(sql, conmaster)
-        sqlcom.Parameters.AddWithValue("@groupid", GroupName)
+        sqlcom.Parameters.AddWithValue("@groupid", GroupId)
         ' The contact is identified by the hidden contactid of the selected row.
         sqlcom.Parameters.AddWithValue("@contactid", dgConView.CurrentRow.Cells("contactid").Value)
         sqlcom.ExecuteNonQuery()

@@ -77,9 +77,9 @@ Partial Public Class frmElmeVex
             sql = " Select Count(*) as PendingSMS"
             sql = sql & " From SendDetail"
             sql = sql & " where userid = @Userid"
-            If Wabcon.State <> ConnectionState.Open Then Wabcon.Open()
+            If WapCon.State <> ConnectionState.Open Then WapCon.Open()
             Dim WapDa As New SqlClient.SqlDataAdapter
-            WapDa = New SqlClient.SqlDataAdapter(sql, Wabcon)
+            WapDa = New SqlClient.SqlDataAdapter(sql, WapCon)
             WapDa.SelectCommand.Parameters.AddWithValue("@Userid", If(WapUserid, ""))
             Dim WapDt As New DataTable
             WapDa.Fill(WapDt)
@@ -248,8 +248,8 @@ Partial Public Class frmElmeVex
             sql = sql & ",@TextMode"
             sql = sql & ")"
             InsertSMS = New SqlClient.SqlCommand
-            If Wabcon.State <> ConnectionState.Open Then Wabcon.Open()
-            InsertSMS = New SqlClient.SqlCommand(sql, Wabcon)
+            If WapCon.State <> ConnectionState.Open Then WapCon.Open()
+            InsertSMS = New SqlClient.SqlCommand(sql, WapCon)
             InsertSMS.Parameters.AddWithValue("@Userid", If(WapUserid, ""))
             InsertSMS.Parameters.AddWithValue("@MobileNo", If(NewMbNo(I), ""))
             InsertSMS.Parameters.AddWithValue("@MsgDet", If(msgdet, ""))
@@ -268,8 +268,8 @@ Partial Public Class frmElmeVex
 
         Dim Balance As String
         Dim GetService As New SqlClient.SqlDataAdapter
-        If Wabcon.State <> ConnectionState.Open Then Wabcon.Open()
-        GetService = New SqlClient.SqlDataAdapter(sql, Wabcon)
+        If WapCon.State <> ConnectionState.Open Then WapCon.Open()
+        GetService = New SqlClient.SqlDataAdapter(sql, WapCon)
         GetService.SelectCommand.Parameters.AddWithValue("@Userid", If(Userid, ""))
         Dim GetSerDt As New DataTable
         GetService.Fill(GetSerDt)
@@ -293,8 +293,8 @@ Partial Public Class frmElmeVex
         sql = sql & " ) as x"
 
         Dim Getbalance As New SqlClient.SqlDataAdapter
-        If Wabcon.State <> ConnectionState.Open Then Wabcon.Open()
-        Getbalance = New SqlClient.SqlDataAdapter(sql, Wabcon)
+        If WapCon.State <> ConnectionState.Open Then WapCon.Open()
+        Getbalance = New SqlClient.SqlDataAdapter(sql, WapCon)
         Getbalance.SelectCommand.Parameters.AddWithValue("@Userid", If(Userid, ""))
         Dim bldt As New DataTable
         Getbalance.Fill(bldt)
@@ -328,11 +328,11 @@ Partial Public Class frmElmeVex
         objExcel = CreateObject("Excel.Application")
         objWorkBook = objExcel.Workbooks.Open(pathname)
         chkLstExcelSheet.Items.Clear()
-        For Each totalWorkSheets In objWorkBook.Worksheets
-            chkLstExcelSheet.Items.Add(totalWorkSheets.Name)
+        For Each objSheet In objWorkBook.Worksheets
+            chkLstExcelSheet.Items.Add(objSheet.Name)
         Next
     End Sub
-    Function ImportAttendence(ByVal PrmPathExcelFile As String, ByVal SheetName As String) As DataTable
+    Function ReadSheet(ByVal PrmPathExcelFile As String, ByVal SheetName As String) As DataTable
         Dim objConn As System.Data.OleDb.OleDbConnection = Nothing
         Try
             Dim StrExcelFileName As String = PrmPathExcelFile
@@ -383,7 +383,7 @@ Partial Public Class frmElmeVex
     Private Sub BtnSheetNameLoad_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BtnSheetNameLoad.Click
         Dim sheetName As String = ""
         For Each sheetName In chkLstExcelSheet.CheckedItems
-            ExcelDT = ImportAttendence(txtExcelFile.Text, sheetName)
+            ExcelDT = ReadSheet(txtExcelFile.Text, sheetName)
             Dim excelApp As New Microsoft.Office.Interop.Excel.ApplicationClass
             Dim workbook As Microsoft.Office.Interop.Excel.Workbook = excelApp.Workbooks.Open(txtExcelFile.Text)
             Dim sheet As Microsoft.Office.Interop.Excel.Worksheet = workbook.Worksheets(sheetName)

@@ -15,20 +15,20 @@ Partial Public Class frmElmeVex
     Private Sub btnbrws_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnbrws.Click
         If Me.OpenFileDialog1.ShowDialog() <> DialogResult.OK Then Exit Sub
         txtfilepath.Text = OpenFileDialog1.FileName
-        Importsheet(txtfilepath.Text)
+        ImportContactSheets(txtfilepath.Text)
     End Sub
 
     ''' <summary>
     ''' Excel is started here only to list sheet names; the rows are read through OLE DB in
     ''' btnload_Click.
     ''' </summary>
-    Public Sub Importsheet(ByVal pathname As String)
+    Public Sub ImportContactSheets(ByVal pathname As String)
         If objExcel IsNot Nothing Then objExcel.Quit()
         objExcel = CType(CreateObject("Excel.Application"), Microsoft.Office.Interop.Excel.Application)
         objWorkBook = objExcel.Workbooks.Open(pathname)
         chkexecsheet.Items.Clear()
-        For Each totalWorkSheets In objWorkBook.Worksheets
-            chkexecsheet.Items.Add(totalWorkSheets.Name)
+        For Each objSheet In objWorkBook.Worksheets
+            chkexecsheet.Items.Add(objSheet.Name)
         Next
 
     End Sub
@@ -46,18 +46,18 @@ Partial Public Class frmElmeVex
         Dim ConStrWinExcel As String = "Provider=Microsoft.ACE.OLEDB.12.0;Data Source={0};Extended Properties='Excel 12.0 Xml;HDR={1}'"
         ' HDR=yes makes the first sheet row the column names. The save step reads the GroupName,
         ' contactname and ContactNo columns by those names.
-        Dim data_source As String = "yes"
+        Dim hdr As String = "yes"
 
         Dim ConStr As String = String.Empty
         '  Here We Make Connection Excel connection on according .xls or .xlsx
         Select Case Ext_.ToLower()
             Case ".xls"
                 'Excel 97-03
-                ConStr = String.Format(ConStrAccExcel, path_, data_source)
+                ConStr = String.Format(ConStrAccExcel, path_, hdr)
                 Exit Select
             Case ".xlsx"
                 'Excel 07
-                ConStr = String.Format(ConStrWinExcel, path_, data_source)
+                ConStr = String.Format(ConStrWinExcel, path_, hdr)
                 Exit Select
         End Select
         If ConStr = String.Empty Then Message("Select an Excel File") : Exit Sub
@@ -232,40 +232,29 @@ Partial Public Class frmElmeVex
     End Sub
 
     Private Sub BtndobSms_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BtndobSms.Click
-        Dim mycmd1 As New SqlCommand
-        Dim completeuid As String = ""
-        Dim Totalsms As Integer
-        Dim pdu As GsmComm.PduConverter.SmsSubmitPdu
-        Dim ts As GsmComm.PduConverter.SmsTimestamp
-
         Dim ActionRes As String = ""
-        Dim pdumsg As String
+        Dim MobileNo As String
         Cursor.Current = Cursors.WaitCursor
         Me.Refresh()
-        pdu = New GsmComm.PduConverter.SmsSubmitPdu
-        ts = Nothing
-        pdumsg = ""
-        Totalsms = 0
-        pdumsg = ""
-        Totalsms = 0
+        MobileNo = ""
 
         For i As Integer = 0 To dgConView.RowCount - 1
 
-            pdumsg = dgConView.Rows(i).Cells("ContactNo").Value.ToString
+            MobileNo = dgConView.Rows(i).Cells("ContactNo").Value.ToString
             Dim contactname As String = dgConView.Rows(i).Cells("contactname").Value.ToString
             Dim SendMessage As String = Replace(txtContactSMSDet.Text, "[CONTACTNAME]", contactname)
             Try
-                ' The number is cleared only after Wap_SendSMS returns. If the send throws, pdumsg
+                ' The number is cleared only after Wap_SendSMS returns. If the send throws, MobileNo
                 ' still holds the number, so the catch block can queue it. Rows with an empty
                 ' number are skipped without queuing.
-                If pdumsg <> "" Then
-                    ActionRes = Wap_SendSMS(SendMessage, pdumsg)
-                    Message("SMS Sending To - " & pdumsg)
-                    pdumsg = ""
+                If MobileNo <> "" Then
+                    ActionRes = Wap_SendSMS(SendMessage, MobileNo)
+                    Message("SMS Sending To - " & MobileNo)
+                    MobileNo = ""
                 End If
             Catch ex As Exception
                 ' A failed send is queued with the already personalised text, not the template.
-                Call InsertPendingDetail(pdumsg, SendMessage)
+                Call InsertPendingDetail(MobileNo, SendMessage)
                 Message(ex.Message)
             End Try
         Next
@@ -312,39 +301,39 @@ Partial Public Class frmElmeVex
         End With
     End Sub
     Public Function smsLenCount(ByVal msgdet As String, ByVal textmode As String) As String
-        Dim msgcunt As Integer = 1
+        Dim msgCount As Integer = 1
         ' The limits split a message into parts: in "U" mode 70 characters fit one part, otherwise
         ' 160. For example, 161 plain characters give 2 and 71 "U" characters give 2. Anything
         ' over 1976 plain or 885 "U" characters is capped at 14. Str adds a leading space, so the
         ' result reads "Length :200 Count: 2".
         If (Len(msgdet) > 1976 And textmode <> "U") Or (Len(msgdet) > 885 And textmode = "U") Then
-            msgcunt = 14
+            msgCount = 14
         ElseIf (Len(msgdet) > 1823 And textmode <> "U") Or (Len(msgdet) > 815 And textmode = "U") Then
-            msgcunt = 13
+            msgCount = 13
         ElseIf (Len(msgdet) > 1670 And textmode <> "U") Or (Len(msgdet) > 745 And textmode = "U") Then
-            msgcunt = 12
+            msgCount = 12
         ElseIf (Len(msgdet) > 1517 And textmode <> "U") Or (Len(msgdet) > 675 And textmode = "U") Then
-            msgcunt = 11
+            msgCount = 11
         ElseIf (Len(msgdet) > 1364 And textmode <> "U") Or (Len(msgdet) > 605 And textmode = "U") Then
-            msgcunt = 10
+            msgCount = 10
         ElseIf (Len(msgdet) > 1211 And textmode <> "U") Or (Len(msgdet) > 532 And textmode = "U") Then
-            msgcunt = 9
+            msgCount = 9
         ElseIf (Len(msgdet) > 1058 And textmode <> "U") Or (Len(msgdet) > 462 And textmode = "U") Then
-            msgcunt = 8
+            msgCount = 8
         ElseIf (Len(msgdet) > 905 And textmode <> "U") Or (Len(msgdet) > 392 And textmode = "U") Then
-            msgcunt = 7
+            msgCount = 7
         ElseIf (Len(msgdet) > 752 And textmode <> "U") Or (Len(msgdet) > 322 And textmode = "U") Then
-            msgcunt = 6
+            msgCount = 6
         ElseIf (Len(msgdet) > 619 And textmode <> "U") Or (Len(msgdet) > 259 And textmode = "U") Then
-            msgcunt = 5
+            msgCount = 5
         ElseIf (Len(msgdet) > 466 And textmode <> "U") Or (Len(msgdet) > 196 And textmode = "U") Then
-            msgcunt = 4
+            msgCount = 4
         ElseIf (Len(msgdet) > 313 And textmode <> "U") Or (Len(msgdet) > 133 And textmode = "U") Then
-            msgcunt = 3
+            msgCount = 3
         ElseIf (Len(msgdet) > 160 And textmode <> "U") Or (Len(msgdet) > 70 And textmode = "U") Then
-            msgcunt = 2
+            msgCount = 2
         End If
-        Return "Length :" & msgdet.Length & " Count:" & Str(msgcunt)
+        Return "Length :" & msgdet.Length & " Count:" & Str(msgCount)
     End Function
 
 End Class

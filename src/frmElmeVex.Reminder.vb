@@ -9,14 +9,14 @@ Partial Public Class frmElmeVex
     ''' </summary>
     Private Sub btnremsave_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnremsave.Click
         Dim dformat As String
-        Dim p1(), p5 As String
-        Dim selgroup As String = ""
+        Dim entryParts(), remDate As String
+        Dim mobileNo As String = ""
         Dim strsql As String
         Dim cmdremsave As SqlCommand
         Dim d As Date
         Dim i As Int32
 
-        Dim pArray() As String
+        Dim dateParts() As String
         Dim index As Integer
         ' The message text is required, and an option that writes rows: one of the list, with a
         ' repeat count for DAILY, MONTHLY and YEARLY. The title goes in as it stands.
@@ -32,11 +32,11 @@ Partial Public Class frmElmeVex
         End If
 
         ' The date is formatted with literal dashes and split into day, month and year. It is then
-        ' rebuilt as yyyy-MM-dd. Every branch relies on exactly this layout for p5, both as
-        ' RemDate and when parsing it back.
+        ' rebuilt as yyyy-MM-dd. Every branch relies on exactly this layout for remDate, both as
+        ' the stored RemDate and when parsing it back.
         dformat = Format(dtprem.Value, "dd-MM-yyyy")
-        pArray = Split(dformat, "-")
-        p5 = pArray(2) & "-" & pArray(1) & "-" & pArray(0) & ""
+        dateParts = Split(dformat, "-")
+        remDate = dateParts(2) & "-" & dateParts(1) & "-" & dateParts(0)
         ' The connection is shared across the form. It is opened only when not already open and is
         ' left open after a successful save.
         If conmaster.State <> ConnectionState.Open Then
@@ -54,11 +54,11 @@ Partial Public Class frmElmeVex
             ' bounds come from the same text, so the values set below never pass the maximum.
             progrem.Maximum = Val(cboremrepet.Text)
 
-            For Each selgroup In chkremdgroup.CheckedItems
+            For Each mobileNo In chkremdgroup.CheckedItems
                 ' Only the text before the first "~" is stored as MobileNo. An entry with no "~"
                 ' is stored whole.
-                p1 = Split(selgroup, "~")
-                selgroup = p1(0)
+                entryParts = Split(mobileNo, "~")
+                mobileNo = entryParts(0)
 
                 ' The option text is matched against these exact spellings, the items of the list.
                 If cboremoption.Text = "ONCE" Then
@@ -70,10 +70,10 @@ Partial Public Class frmElmeVex
                     strsql = strsql & " Values ("
                     strsql = strsql & "@Title"
                     strsql = strsql & ",@Detail"
-                    strsql = strsql & ",'" & p5 & "'"
+                    strsql = strsql & ",'" & remDate & "'"
                     strsql = strsql & ",'" & Format(Date.Now, "yyyy-MM-dd HH:mm:ss") & "'"
                     strsql = strsql & ",'O'"
-                    strsql = strsql & ",'" & p5 & "'"
+                    strsql = strsql & ",'" & remDate & "'"
                     strsql = strsql & ",'" & Format(Date.Now, "yyyy-MM-dd HH:mm:ss") & "'"
                     ' Active and SendSms are stored as Y or N from the two check boxes at the
                     ' moment of saving.
@@ -88,7 +88,7 @@ Partial Public Class frmElmeVex
                     cmdremsave = New SqlCommand(strsql, conmaster)
                     cmdremsave.Parameters.AddWithValue("@Title", Txtremtit.Text)
                     cmdremsave.Parameters.AddWithValue("@Detail", txtremmsg.Text)
-                    cmdremsave.Parameters.AddWithValue("@MobileNo", selgroup)
+                    cmdremsave.Parameters.AddWithValue("@MobileNo", mobileNo)
                     cmdremsave.ExecuteNonQuery()
 
                 ElseIf cboremoption.Text = "DAILY" Then
@@ -104,14 +104,14 @@ Partial Public Class frmElmeVex
                         strsql = strsql & " Values ("
                         strsql = strsql & "@Title"
                         strsql = strsql & ",@Detail"
-                        strsql = strsql & ",'" & p5 & "'"
+                        strsql = strsql & ",'" & remDate & "'"
                         strsql = strsql & ",'" & Format(Date.Now, "yyyy-MM-dd HH:mm:ss") & "'"
                         strsql = strsql & ",'D'"
 
-                        ' Parsing p5 back gives a Date at midnight for the date arithmetic. It is
+                        ' Parsing remDate back gives a Date at midnight for the date arithmetic. It is
                         ' re-parsed on each pass, so every offset starts from the same base. The
                         ' fixed digit layout makes the round trip independent of culture.
-                        d = DateTime.ParseExact(p5.ToString(), "yyyy-MM-dd", Nothing)
+                        d = DateTime.ParseExact(remDate, "yyyy-MM-dd", Nothing)
                         ' Daily rows get BeforeDate = start + i days, so the start date itself is
                         ' never a BeforeDate here. With 3 repeats that is start+1, start+2 and
                         ' start+3, while RemDate stays the start date on every row.
@@ -126,7 +126,7 @@ Partial Public Class frmElmeVex
                         cmdremsave = New SqlCommand(strsql, conmaster)
                         cmdremsave.Parameters.AddWithValue("@Title", Txtremtit.Text)
                         cmdremsave.Parameters.AddWithValue("@Detail", txtremmsg.Text)
-                        cmdremsave.Parameters.AddWithValue("@MobileNo", selgroup)
+                        cmdremsave.Parameters.AddWithValue("@MobileNo", mobileNo)
                         cmdremsave.ExecuteNonQuery()
 
                     Next i
@@ -140,11 +140,11 @@ Partial Public Class frmElmeVex
                         strsql = strsql & " Values ("
                         strsql = strsql & "@Title"
                         strsql = strsql & ",@Detail"
-                        strsql = strsql & ",'" & p5 & "'"
+                        strsql = strsql & ",'" & remDate & "'"
                         strsql = strsql & ",'" & Format(Date.Now, "yyyy-MM-dd HH:mm:ss") & "'"
                         strsql = strsql & ",'M'"
 
-                        d = DateTime.ParseExact(p5.ToString(), "yyyy-MM-dd", Nothing)
+                        d = DateTime.ParseExact(remDate, "yyyy-MM-dd", Nothing)
                         ' DateAdd with "M" keeps the day of month where it can. Where it can't, it
                         ' clamps to the month's last day, so the 31st plus one month can land on
                         ' the 30th or the 28th/29th. Dates and times go into the SQL text in the
@@ -160,7 +160,7 @@ Partial Public Class frmElmeVex
                         cmdremsave = New SqlCommand(strsql, conmaster)
                         cmdremsave.Parameters.AddWithValue("@Title", Txtremtit.Text)
                         cmdremsave.Parameters.AddWithValue("@Detail", txtremmsg.Text)
-                        cmdremsave.Parameters.AddWithValue("@MobileNo", selgroup)
+                        cmdremsave.Parameters.AddWithValue("@MobileNo", mobileNo)
                         cmdremsave.ExecuteNonQuery()
 
                     Next i
@@ -173,11 +173,11 @@ Partial Public Class frmElmeVex
                     strsql = strsql & " Values ("
                     strsql = strsql & "@Title"
                     strsql = strsql & ",@Detail"
-                    strsql = strsql & ",'" & p5 & "'"
+                    strsql = strsql & ",'" & remDate & "'"
                     strsql = strsql & ",'" & Format(Date.Now, "yyyy-MM-dd HH:mm:ss") & "'"
                     strsql = strsql & ",'Q'"
 
-                    d = DateTime.ParseExact(p5.ToString(), "yyyy-MM-dd", Nothing)
+                    d = DateTime.ParseExact(remDate, "yyyy-MM-dd", Nothing)
                     strsql = strsql & ",'" & Format(DateAdd("M", 0, d), "yyyy-MM-dd") & "'"
                     strsql = strsql & ",'" & Format(Date.Now, "yyyy-MM-dd HH:mm:ss") & "'"
                     strsql = strsql & ",'" & IIf(chkremactive.Checked = True, "Y", "N") & "'"
@@ -189,7 +189,7 @@ Partial Public Class frmElmeVex
                     cmdremsave = New SqlCommand(strsql, conmaster)
                     cmdremsave.Parameters.AddWithValue("@Title", Txtremtit.Text)
                     cmdremsave.Parameters.AddWithValue("@Detail", txtremmsg.Text)
-                    cmdremsave.Parameters.AddWithValue("@MobileNo", selgroup)
+                    cmdremsave.Parameters.AddWithValue("@MobileNo", mobileNo)
                     cmdremsave.ExecuteNonQuery()
                     For i = 1 To Val(cboremrepet.Text)
                         progrem.Value = i
@@ -198,11 +198,11 @@ Partial Public Class frmElmeVex
                         strsql = strsql & " Values ("
                         strsql = strsql & "@Title"
                         strsql = strsql & ",@Detail"
-                        strsql = strsql & ",'" & p5 & "'"
+                        strsql = strsql & ",'" & remDate & "'"
                         strsql = strsql & ",'" & Format(Date.Now, "yyyy-MM-dd HH:mm:ss") & "'"
                         strsql = strsql & ",'Q'"
 
-                        d = DateTime.ParseExact(p5.ToString(), "yyyy-MM-dd", Nothing)
+                        d = DateTime.ParseExact(remDate, "yyyy-MM-dd", Nothing)
                         ' The offset is always counted from the start date, not from the row
                         ' before. Month-end clamping in one row therefore never carries into the
                         ' next. A start on the 31st gives a shorter month's last day, then the
@@ -218,7 +218,7 @@ Partial Public Class frmElmeVex
                         cmdremsave = New SqlCommand(strsql, conmaster)
                         cmdremsave.Parameters.AddWithValue("@Title", Txtremtit.Text)
                         cmdremsave.Parameters.AddWithValue("@Detail", txtremmsg.Text)
-                        cmdremsave.Parameters.AddWithValue("@MobileNo", selgroup)
+                        cmdremsave.Parameters.AddWithValue("@MobileNo", mobileNo)
                         cmdremsave.ExecuteNonQuery()
                     Next i
                 ElseIf cboremoption.Text = "HALFLY" Then
@@ -229,10 +229,10 @@ Partial Public Class frmElmeVex
                     strsql = strsql & " Values ("
                     strsql = strsql & "@Title"
                     strsql = strsql & ",@Detail"
-                    strsql = strsql & ",'" & p5 & "'"
+                    strsql = strsql & ",'" & remDate & "'"
                     strsql = strsql & ",'" & Format(Date.Now, "yyyy-MM-dd HH:mm:ss") & "'"
                     strsql = strsql & ",'H'"
-                    d = DateTime.ParseExact(p5.ToString, "yyyy-MM-dd", Nothing)
+                    d = DateTime.ParseExact(remDate, "yyyy-MM-dd", Nothing)
 
 
                     strsql = strsql & ",'" & Format(DateAdd("M", 0, d), "yyyy-MM-dd") & "'"
@@ -246,7 +246,7 @@ Partial Public Class frmElmeVex
                     cmdremsave = New SqlCommand(strsql, conmaster)
                     cmdremsave.Parameters.AddWithValue("@Title", Txtremtit.Text)
                     cmdremsave.Parameters.AddWithValue("@Detail", txtremmsg.Text)
-                    cmdremsave.Parameters.AddWithValue("@MobileNo", selgroup)
+                    cmdremsave.Parameters.AddWithValue("@MobileNo", mobileNo)
                     cmdremsave.ExecuteNonQuery()
                     For i = 1 To Val(cboremrepet.Text)
                         progrem.Value = i
@@ -255,11 +255,11 @@ Partial Public Class frmElmeVex
                         strsql = strsql & " Values ("
                         strsql = strsql & "@Title"
                         strsql = strsql & ",@Detail"
-                        strsql = strsql & ",'" & p5 & "'"
+                        strsql = strsql & ",'" & remDate & "'"
                         strsql = strsql & ",'" & Format(Date.Now, "yyyy-MM-dd HH:mm:ss") & "'"
                         strsql = strsql & ",'H'"
 
-                        d = DateTime.ParseExact(p5.ToString(), "yyyy-MM-dd", Nothing)
+                        d = DateTime.ParseExact(remDate, "yyyy-MM-dd", Nothing)
                         strsql = strsql & ",'" & Format(DateAdd("M", i * 6, d), "yyyy-MM-dd") & "'"
                         strsql = strsql & ",'" & Format(Date.Now, "yyyy-MM-dd HH:mm:ss") & "'"
                         strsql = strsql & ",'" & IIf(chkremactive.Checked = True, "Y", "N") & "'"
@@ -271,7 +271,7 @@ Partial Public Class frmElmeVex
                         cmdremsave = New SqlCommand(strsql, conmaster)
                         cmdremsave.Parameters.AddWithValue("@Title", Txtremtit.Text)
                         cmdremsave.Parameters.AddWithValue("@Detail", txtremmsg.Text)
-                        cmdremsave.Parameters.AddWithValue("@MobileNo", selgroup)
+                        cmdremsave.Parameters.AddWithValue("@MobileNo", mobileNo)
                         cmdremsave.ExecuteNonQuery()
                     Next i
                 ElseIf cboremoption.Text = "YEARLY" Then
@@ -285,11 +285,11 @@ Partial Public Class frmElmeVex
                         strsql = strsql & " Values ("
                         strsql = strsql & "@Title"
                         strsql = strsql & ",@Detail"
-                        strsql = strsql & ",'" & p5 & "'"
+                        strsql = strsql & ",'" & remDate & "'"
                         strsql = strsql & ",'" & Format(Date.Now, "yyyy-MM-dd HH:mm:ss") & "'"
                         strsql = strsql & ",'Y'"
 
-                        d = DateTime.ParseExact(p5.ToString, "yyyy-MM-dd", Nothing)
+                        d = DateTime.ParseExact(remDate, "yyyy-MM-dd", Nothing)
                         ' The yearly offset is also counted from the start date. A start on the
                         ' leap day falls back to the 28th in years without one.
                         strsql = strsql & ",'" & Format(DateAdd("yyyy", i, d), "yyyy-MM-dd") & "'"
@@ -305,11 +305,11 @@ Partial Public Class frmElmeVex
                         cmdremsave = New SqlCommand(strsql, conmaster)
                         cmdremsave.Parameters.AddWithValue("@Title", Txtremtit.Text)
                         cmdremsave.Parameters.AddWithValue("@Detail", txtremmsg.Text)
-                        cmdremsave.Parameters.AddWithValue("@MobileNo", selgroup)
+                        cmdremsave.Parameters.AddWithValue("@MobileNo", mobileNo)
                         cmdremsave.ExecuteNonQuery()
                     Next i
                 End If
-            Next selgroup
+            Next mobileNo
 
             ' Numbers typed into the phone list are stored exactly as listed, with no "~" split.
             ' The option branches below mirror the group branches above.
@@ -318,7 +318,7 @@ Partial Public Class frmElmeVex
 
 
                     ' The list item is an Object and becomes a String by implicit conversion.
-                    selgroup = listremphone.Items(index)
+                    mobileNo = listremphone.Items(index)
 
                     If cboremoption.Text = "ONCE" Then
 
@@ -327,10 +327,10 @@ Partial Public Class frmElmeVex
                         strsql = strsql & " Values ("
                         strsql = strsql & "@Title"
                         strsql = strsql & ",@Detail"
-                        strsql = strsql & ",'" & p5 & "'"
+                        strsql = strsql & ",'" & remDate & "'"
                         strsql = strsql & ",'" & Format(Date.Now, "yyyy-MM-dd HH:mm:ss") & "'"
                         strsql = strsql & ",'O'"
-                        strsql = strsql & ",'" & p5 & "'"
+                        strsql = strsql & ",'" & remDate & "'"
                         strsql = strsql & ",'" & Format(Date.Now, "yyyy-MM-dd HH:mm:ss") & "'"
                         strsql = strsql & ",'" & IIf(chkremactive.Checked = True, "Y", "N") & "'"
                         strsql = strsql & ",'" & IIf(chkremsend.Checked = True, "Y", "N") & "'"
@@ -341,7 +341,7 @@ Partial Public Class frmElmeVex
                         cmdremsave = New SqlCommand(strsql, conmaster)
                         cmdremsave.Parameters.AddWithValue("@Title", Txtremtit.Text)
                         cmdremsave.Parameters.AddWithValue("@Detail", txtremmsg.Text)
-                        cmdremsave.Parameters.AddWithValue("@MobileNo", selgroup)
+                        cmdremsave.Parameters.AddWithValue("@MobileNo", mobileNo)
                         cmdremsave.ExecuteNonQuery()
 
                     ElseIf cboremoption.Text = "DAILY" Then
@@ -355,11 +355,11 @@ Partial Public Class frmElmeVex
                             strsql = strsql & " Values ("
                             strsql = strsql & "@Title"
                             strsql = strsql & ",@Detail"
-                            strsql = strsql & ",'" & p5 & "'"
+                            strsql = strsql & ",'" & remDate & "'"
                             strsql = strsql & ",'" & Format(Date.Now, "yyyy-MM-dd HH:mm:ss") & "'"
                             strsql = strsql & ",'D'"
 
-                            d = DateTime.ParseExact(p5.ToString(), "yyyy-MM-dd", Nothing)
+                            d = DateTime.ParseExact(remDate, "yyyy-MM-dd", Nothing)
                             strsql = strsql & ",'" & Format(DateAdd("d", i, d), "yyyy-MM-dd") & "'"
                             strsql = strsql & ",'" & Format(Date.Now, "yyyy-MM-dd HH:mm:ss") & "'"
                             strsql = strsql & ",'" & IIf(chkremactive.Checked = True, "Y", "N") & "'"
@@ -371,7 +371,7 @@ Partial Public Class frmElmeVex
                             cmdremsave = New SqlCommand(strsql, conmaster)
                             cmdremsave.Parameters.AddWithValue("@Title", Txtremtit.Text)
                             cmdremsave.Parameters.AddWithValue("@Detail", txtremmsg.Text)
-                            cmdremsave.Parameters.AddWithValue("@MobileNo", selgroup)
+                            cmdremsave.Parameters.AddWithValue("@MobileNo", mobileNo)
                             cmdremsave.ExecuteNonQuery()
 
                         Next i
@@ -383,11 +383,11 @@ Partial Public Class frmElmeVex
                             strsql = strsql & " Values ("
                             strsql = strsql & "@Title"
                             strsql = strsql & ",@Detail"
-                            strsql = strsql & ",'" & p5 & "'"
+                            strsql = strsql & ",'" & remDate & "'"
                             strsql = strsql & ",'" & Format(Date.Now, "yyyy-MM-dd HH:mm:ss") & "'"
                             strsql = strsql & ",'M'"
 
-                            d = DateTime.ParseExact(p5.ToString(), "yyyy-MM-dd", Nothing)
+                            d = DateTime.ParseExact(remDate, "yyyy-MM-dd", Nothing)
                             strsql = strsql & ",'" & Format(DateAdd("M", i, d), "yyyy-MM-dd") & "'"
                             strsql = strsql & ",'" & Format(Date.Now, "yyyy-MM-dd HH:mm:ss") & "'"
                             strsql = strsql & ",'" & IIf(chkremactive.Checked = True, "Y", "N") & "'"
@@ -399,7 +399,7 @@ Partial Public Class frmElmeVex
                             cmdremsave = New SqlCommand(strsql, conmaster)
                             cmdremsave.Parameters.AddWithValue("@Title", Txtremtit.Text)
                             cmdremsave.Parameters.AddWithValue("@Detail", txtremmsg.Text)
-                            cmdremsave.Parameters.AddWithValue("@MobileNo", selgroup)
+                            cmdremsave.Parameters.AddWithValue("@MobileNo", mobileNo)
                             cmdremsave.ExecuteNonQuery()
 
                         Next i
@@ -409,11 +409,11 @@ Partial Public Class frmElmeVex
                         strsql = strsql & " Values ("
                         strsql = strsql & "@Title"
                         strsql = strsql & ",@Detail"
-                        strsql = strsql & ",'" & p5 & "'"
+                        strsql = strsql & ",'" & remDate & "'"
                         strsql = strsql & ",'" & Format(Date.Now, "yyyy-MM-dd HH:mm:ss") & "'"
                         strsql = strsql & ",'Q'"
 
-                        d = DateTime.ParseExact(p5.ToString(), "yyyy-MM-dd", Nothing)
+                        d = DateTime.ParseExact(remDate, "yyyy-MM-dd", Nothing)
                         strsql = strsql & ",'" & Format(DateAdd("M", 0, d), "yyyy-MM-dd") & "'"
                         strsql = strsql & ",'" & Format(Date.Now, "yyyy-MM-dd HH:mm:ss") & "'"
                         strsql = strsql & ",'" & IIf(chkremactive.Checked = True, "Y", "N") & "'"
@@ -425,7 +425,7 @@ Partial Public Class frmElmeVex
                         cmdremsave = New SqlCommand(strsql, conmaster)
                         cmdremsave.Parameters.AddWithValue("@Title", Txtremtit.Text)
                         cmdremsave.Parameters.AddWithValue("@Detail", txtremmsg.Text)
-                        cmdremsave.Parameters.AddWithValue("@MobileNo", selgroup)
+                        cmdremsave.Parameters.AddWithValue("@MobileNo", mobileNo)
                         cmdremsave.ExecuteNonQuery()
                         For i = 1 To Val(cboremrepet.Text)
                             progrem.Value = i
@@ -434,11 +434,11 @@ Partial Public Class frmElmeVex
                             strsql = strsql & " Values ("
                             strsql = strsql & "@Title"
                             strsql = strsql & ",@Detail"
-                            strsql = strsql & ",'" & p5 & "'"
+                            strsql = strsql & ",'" & remDate & "'"
                             strsql = strsql & ",'" & Format(Date.Now, "yyyy-MM-dd HH:mm:ss") & "'"
                             strsql = strsql & ",'Q'"
 
-                            d = DateTime.ParseExact(p5.ToString(), "yyyy-MM-dd", Nothing)
+                            d = DateTime.ParseExact(remDate, "yyyy-MM-dd", Nothing)
                             strsql = strsql & ",'" & Format(DateAdd("M", i * 3, d), "yyyy-MM-dd") & "'"
                             strsql = strsql & ",'" & Format(Date.Now, "yyyy-MM-dd HH:mm:ss") & "'"
                             strsql = strsql & ",'" & IIf(chkremactive.Checked = True, "Y", "N") & "'"
@@ -450,7 +450,7 @@ Partial Public Class frmElmeVex
                             cmdremsave = New SqlCommand(strsql, conmaster)
                             cmdremsave.Parameters.AddWithValue("@Title", Txtremtit.Text)
                             cmdremsave.Parameters.AddWithValue("@Detail", txtremmsg.Text)
-                            cmdremsave.Parameters.AddWithValue("@MobileNo", selgroup)
+                            cmdremsave.Parameters.AddWithValue("@MobileNo", mobileNo)
                             cmdremsave.ExecuteNonQuery()
                         Next i
                     ElseIf cboremoption.Text = "HALFLY" Then
@@ -459,11 +459,11 @@ Partial Public Class frmElmeVex
                         strsql = strsql & " Values ("
                         strsql = strsql & "@Title"
                         strsql = strsql & ",@Detail"
-                        strsql = strsql & ",'" & p5 & "'"
+                        strsql = strsql & ",'" & remDate & "'"
                         strsql = strsql & ",'" & Format(Date.Now, "yyyy-MM-dd HH:mm:ss") & "'"
                         strsql = strsql & ",'H'"
 
-                        d = DateTime.ParseExact(p5.ToString, "yyyy-MM-dd", Nothing)
+                        d = DateTime.ParseExact(remDate, "yyyy-MM-dd", Nothing)
 
                         strsql = strsql & ",'" & Format(DateAdd("M", 0, d), "yyyy-MM-dd") & "'"
                         strsql = strsql & ",'" & Format(Date.Now, "yyyy-MM-dd HH:mm:ss") & "'"
@@ -476,7 +476,7 @@ Partial Public Class frmElmeVex
                         cmdremsave = New SqlCommand(strsql, conmaster)
                         cmdremsave.Parameters.AddWithValue("@Title", Txtremtit.Text)
                         cmdremsave.Parameters.AddWithValue("@Detail", txtremmsg.Text)
-                        cmdremsave.Parameters.AddWithValue("@MobileNo", selgroup)
+                        cmdremsave.Parameters.AddWithValue("@MobileNo", mobileNo)
                         cmdremsave.ExecuteNonQuery()
                         For i = 1 To Val(cboremrepet.Text)
                             progrem.Value = i
@@ -485,11 +485,11 @@ Partial Public Class frmElmeVex
                             strsql = strsql & " Values ("
                             strsql = strsql & "@Title"
                             strsql = strsql & ",@Detail"
-                            strsql = strsql & ",'" & p5 & "'"
+                            strsql = strsql & ",'" & remDate & "'"
                             strsql = strsql & ",'" & Format(Date.Now, "yyyy-MM-dd HH:mm:ss") & "'"
                             strsql = strsql & ",'H'"
 
-                            d = DateTime.ParseExact(p5.ToString(), "yyyy-MM-dd", Nothing)
+                            d = DateTime.ParseExact(remDate, "yyyy-MM-dd", Nothing)
                             strsql = strsql & ",'" & Format(DateAdd("M", i * 6, d), "yyyy-MM-dd") & "'"
                             strsql = strsql & ",'" & Format(Date.Now, "yyyy-MM-dd HH:mm:ss") & "'"
                             strsql = strsql & ",'" & IIf(chkremactive.Checked = True, "Y", "N") & "'"
@@ -501,7 +501,7 @@ Partial Public Class frmElmeVex
                             cmdremsave = New SqlCommand(strsql, conmaster)
                             cmdremsave.Parameters.AddWithValue("@Title", Txtremtit.Text)
                             cmdremsave.Parameters.AddWithValue("@Detail", txtremmsg.Text)
-                            cmdremsave.Parameters.AddWithValue("@MobileNo", selgroup)
+                            cmdremsave.Parameters.AddWithValue("@MobileNo", mobileNo)
                             cmdremsave.ExecuteNonQuery()
                         Next i
 
@@ -514,11 +514,11 @@ Partial Public Class frmElmeVex
                             strsql = strsql & " Values ("
                             strsql = strsql & "@Title"
                             strsql = strsql & ",@Detail"
-                            strsql = strsql & ",'" & p5 & "'"
+                            strsql = strsql & ",'" & remDate & "'"
                             strsql = strsql & ",'" & Format(Date.Now, "yyyy-MM-dd HH:mm:ss") & "'"
                             strsql = strsql & ",'Y'"
 
-                            d = DateTime.ParseExact(p5.ToString, "yyyy-MM-dd", Nothing)
+                            d = DateTime.ParseExact(remDate, "yyyy-MM-dd", Nothing)
                             strsql = strsql & ",'" & Format(DateAdd("yyyy", i, d), "yyyy-MM-dd") & "'"
                             strsql = strsql & ",'" & Format(d, "yyyy-MM-dd") & "'"
                             strsql = strsql & ",'" & IIf(chkremactive.Checked = True, "Y", "N") & "'"
@@ -530,7 +530,7 @@ Partial Public Class frmElmeVex
                             cmdremsave = New SqlCommand(strsql, conmaster)
                             cmdremsave.Parameters.AddWithValue("@Title", Txtremtit.Text)
                             cmdremsave.Parameters.AddWithValue("@Detail", txtremmsg.Text)
-                            cmdremsave.Parameters.AddWithValue("@MobileNo", selgroup)
+                            cmdremsave.Parameters.AddWithValue("@MobileNo", mobileNo)
                             cmdremsave.ExecuteNonQuery()
                         Next i
                     End If

@@ -78,9 +78,9 @@ Partial Public Class frmElmeVex
         dbConnection()
 
         sql = "select Userid,Createby from UserDetail where userid = @userid"
-        If Wabcon.State <> ConnectionState.Open Then Wabcon.Open()
+        If WapCon.State <> ConnectionState.Open Then WapCon.Open()
         comDT = New DataTable
-        Dim userCmd As New SqlCommand(sql, Wabcon)
+        Dim userCmd As New SqlCommand(sql, WapCon)
         userCmd.Parameters.AddWithValue("@userid", If(WapUserid, ""))
         comDA = New SqlDataAdapter(userCmd)
         comDA.Fill(comDT)

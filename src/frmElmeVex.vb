@@ -57,7 +57,7 @@ Partial Public Class frmElmeVex
     ''' <summary>
     ''' This holds a single Worksheet, not a collection of sheets.
     ''' </summary>
-    Private totalWorkSheets As Excel.Worksheet
+    Private objSheet As Excel.Worksheet
     Private objWorkSheets As Excel.Worksheet
     ''' <summary>
     ''' This starts as an empty string rather than Nothing.

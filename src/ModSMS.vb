@@ -161,7 +161,6 @@ Module ModSMS
                             Optional ByVal SetDefault As Boolean = True) As Integer
 
 
-        Dim txtcom As Object = Nothing
         Dim da As New SqlDataAdapter
         Dim dt As New DataTable
         If TypeOf Sender Is ComboBox Then

@@ -93,23 +93,15 @@ Partial Public Class frmElmeVex
         End If
     End Sub
     Private Sub BtnExcelSend_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BtnExcelSend.Click
-        Dim sqcom As New SqlCommand
-        Dim msgDet As Integer
         Dim MobileNo As String = ""
         Dim msgText As String
-        Dim IDNo As String
         Dim msgSend As String = ""
         'Code to SendSms
         Cursor.Current = Cursors.WaitCursor
         Me.Refresh()
 
-        Dim pdu As New GsmComm.PduConverter.SmsSubmitPdu()
-        Dim timestamp As New SmsTimestamp()
-
         MobileNo = ""
         msgText = ""
-
-        msgDet = 0
 
         Dim SmsCount As Integer
         For SmsCount = 0 To chkLstExcelMobile.Items.Count - 1
@@ -128,7 +120,6 @@ Partial Public Class frmElmeVex
                         ' A send clears MobileNo, and so does a failed one once it is queued.
                         MobileNo = ""
 
-                        msgDet = 0
                     End If
 
 
@@ -548,7 +539,7 @@ Partial Public Class frmElmeVex
 
         Dim pdu As New GsmComm.PduConverter.SmsSubmitPdu()
 
-        pdu = New GsmComm.PduConverter.SmsSubmitPdu(txtMessage.Text, String.Concat("", txtMobileNo.Text), "")
+        pdu = New GsmComm.PduConverter.SmsSubmitPdu(txtMessage.Text, txtMobileNo.Text, "")
 
         Dim rdMemLoc As String = ""
         Dim rdMode As GsmComm.GsmCommunication.PhoneMessageStatus

@@ -247,7 +247,6 @@ Partial Public Class frmElmeVex
             sql = sql & ",'" & Format(Date.Now, "HH:mm") & "'"
             sql = sql & ",@TextMode"
             sql = sql & ")"
-            InsertSMS = New SqlClient.SqlCommand
             If WapCon.State <> ConnectionState.Open Then WapCon.Open()
             InsertSMS = New SqlClient.SqlCommand(sql, WapCon)
             InsertSMS.Parameters.AddWithValue("@Userid", If(WapUserid, ""))
@@ -393,9 +392,8 @@ Partial Public Class frmElmeVex
             ChkLstExcelCol.Items.Clear()
             chkLstContentCol.Items.Clear()
 
-            Dim k = 1
             For i As Integer = 1 To range.Columns.Count
-                cell = range.Cells(k, i)
+                cell = range.Cells(1, i)
                 ChkLstExcelCol.Items.Add(cell.value)
                 chkLstContentCol.Items.Add(cell.value)
 

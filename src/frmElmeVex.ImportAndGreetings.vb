@@ -24,7 +24,7 @@ Partial Public Class frmElmeVex
     ''' </summary>
     Public Sub ImportContactSheets(ByVal pathname As String)
         If objExcel IsNot Nothing Then objExcel.Quit()
-        objExcel = CType(CreateObject("Excel.Application"), Microsoft.Office.Interop.Excel.Application)
+        objExcel = CreateObject("Excel.Application")
         objWorkBook = objExcel.Workbooks.Open(pathname)
         chkexecsheet.Items.Clear()
         For Each objSheet In objWorkBook.Worksheets
@@ -54,11 +54,9 @@ Partial Public Class frmElmeVex
             Case ".xls"
                 'Excel 97-03
                 ConStr = String.Format(ConStrAccExcel, path_, hdr)
-                Exit Select
             Case ".xlsx"
                 'Excel 07
                 ConStr = String.Format(ConStrWinExcel, path_, hdr)
-                Exit Select
         End Select
         If ConStr = String.Empty Then Message("Select an Excel File") : Exit Sub
 
@@ -82,14 +80,14 @@ Partial Public Class frmElmeVex
             Using cmd As New OleDb.OleDbCommand()
                 Using oda As New OleDb.OleDbDataAdapter()
                     Dim dt As New DataTable()
-                    cmd.CommandText = (System.Convert.ToString("SELECT * From [") & TableName) + "]"
+                    cmd.CommandText = "SELECT * From [" & TableName & "]"
                     cmd.Connection = Con
                     Con.Open()
                     oda.SelectCommand = cmd
                     oda.Fill(dt)
                     Con.Close()
                     'Here bind datatable to the gridview
-                    dgcontact.DataSource = [dt]
+                    dgcontact.DataSource = dt
                 End Using
             End Using
         End Using

@@ -20,13 +20,11 @@ Partial Public Class frmElmeVex
         Dim pduEncoder As SmsSubmitPdu
         Dim str As String
         If Mobile.Checked = True Then
-            Dim smsnumber As String = ""
             Cursor.Current = Cursors.WaitCursor ' arrow + hourglass
             Refresh()
-            pduEncoder = New SmsSubmitPdu
 
             Try
-                pduEncoder = New SmsSubmitPdu(txtMessage.Text, "" & txtMobileNo.Text, "")
+                pduEncoder = New SmsSubmitPdu(txtMessage.Text, txtMobileNo.Text, "")
                 comm.SendMessage(pduEncoder)
                 InsertSendDetail(txtMobileNo.Text, txtMessage.Text)
                 str = "SMS Send Sucessfully"
@@ -289,17 +287,11 @@ Partial Public Class frmElmeVex
     Private Sub txtBulkMobileNo_TextChanged(ByVal sender As Object, ByVal e As EventArgs) Handles txtBulkMobileNo.TextChanged
     End Sub
     Private Sub BtnBulkSMS_Click(ByVal sender As Object, ByVal e As EventArgs) Handles BtnBulkSMS.Click
-        Dim smsnumber As String = ""
         Dim cnt As Integer = 0
         Dim Phonenumbers As String
         Dim str As String = ""
-        Dim cmd As New SqlCommand
         Cursor.Current = Cursors.WaitCursor ' arrow + hourglass
         Refresh()
-        Dim pduEncoder As SmsSubmitPdu
-        pduEncoder = New SmsSubmitPdu
-        Dim timestamp As SmsTimestamp
-        timestamp = New SmsTimestamp
         Phonenumbers = ""
         cnt = 0
         For Each smsitem As Object In ChkLstMobileNo.CheckedItems

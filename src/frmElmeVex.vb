@@ -4,7 +4,6 @@ Imports System.Runtime.InteropServices
 
 Imports Excel = Microsoft.Office.Interop.Excel
 Imports Microsoft.VisualBasic.ControlChars
-Imports PDUConverter
 <Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
 Partial Public Class frmElmeVex
     Inherits System.Windows.Forms.Form

@@ -32,10 +32,6 @@ Namespace GsmComm.PduConverter
         End Sub
     End Class
 
-    Public Class SmsTimestamp
-        Public Value As Date = Date.Now
-    End Class
-
 End Namespace
 
 Namespace GsmComm.GsmCommunication

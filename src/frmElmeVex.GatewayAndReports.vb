@@ -358,7 +358,7 @@ Partial Public Class frmElmeVex
 
             Dim da As New System.Data.OleDb.OleDbDataAdapter("select * from [" + SheetName + "$]", objConn)
 
-            da.TableMappings.Add("Table", "Attendence")
+            da.TableMappings.Add("Table", "Sheet")
             Dim ds As New DataSet
 
             da.Fill(ds)

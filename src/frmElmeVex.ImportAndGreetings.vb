@@ -38,25 +38,25 @@ Partial Public Class frmElmeVex
 
     Private Sub btnload_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnload.Click
 
-        Dim Ext_ As String
+        Dim fileExt As String
         ' The path comes from the dialog, not from txtfilepath.
-        Dim path_ As String = OpenFileDialog1.FileName
-        Ext_ = Path.GetExtension(path_)
-        Dim ConStrAccExcel As String = "Provider=Microsoft.JET.OLEDB.4.0;Data Source={0};Extended Properties='Excel 8.0;HDR={1}'"
-        Dim ConStrWinExcel As String = "Provider=Microsoft.ACE.OLEDB.12.0;Data Source={0};Extended Properties='Excel 12.0 Xml;HDR={1}'"
+        Dim excelPath As String = OpenFileDialog1.FileName
+        fileExt = Path.GetExtension(excelPath)
+        Dim ConStrXls As String = "Provider=Microsoft.JET.OLEDB.4.0;Data Source={0};Extended Properties='Excel 8.0;HDR={1}'"
+        Dim ConStrXlsx As String = "Provider=Microsoft.ACE.OLEDB.12.0;Data Source={0};Extended Properties='Excel 12.0 Xml;HDR={1}'"
         ' HDR=yes makes the first sheet row the column names. The save step reads the GroupName,
         ' contactname and ContactNo columns by those names.
         Dim hdr As String = "yes"
 
         Dim ConStr As String = String.Empty
         '  Here We Make Connection Excel connection on according .xls or .xlsx
-        Select Case Ext_.ToLower()
+        Select Case fileExt.ToLower()
             Case ".xls"
                 'Excel 97-03
-                ConStr = String.Format(ConStrAccExcel, path_, hdr)
+                ConStr = String.Format(ConStrXls, excelPath, hdr)
             Case ".xlsx"
                 'Excel 07
-                ConStr = String.Format(ConStrWinExcel, path_, hdr)
+                ConStr = String.Format(ConStrXlsx, excelPath, hdr)
         End Select
         If ConStr = String.Empty Then Message("Select an Excel File") : Exit Sub
 
